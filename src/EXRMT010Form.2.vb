@@ -1,0 +1,4 @@
+Partial Public Class EXRMT010Form
+    Inherits System.Windows.Forms.Form
+
+End Class
