@@ -24,8 +24,6 @@ Partial Public Class EXRMT010Form
     '------------------------------------------------------
     ' 変更フラグ
 
-    Public Property TemplatePath As String
-
 #End Region
 
 #Region "テンプレート保存入力チェック"
@@ -427,7 +425,7 @@ Partial Public Class EXRMT010Form
 
         ' The licence is checked before any dialog opens. If it is unregistered and CheckRegDate
         ' fails, the picker exits without changing any path.
-        If Not CheckLicense(GetSetting(My.Application.Info.AssemblyName, "RegInfo", "License", "")) Then
+        If Not clsCommon.CheckLicense(GetSetting(My.Application.Info.AssemblyName, "RegInfo", "License", "")) Then
             ' ライセンスキーが登録されていない場合
 
             If Not clsCommon.CheckRegDate() Then
@@ -452,7 +450,7 @@ Partial Public Class EXRMT010Form
                         ' Without an existing current file, the dialog starts in the
                         ' Option/TemplatePath folder from ExcelReportMaker.ini beside the
                         ' executable. The Access and CSV pickers use the same key.
-                        .InitialDirectory = GetIniString("Option", "TemplatePath", "", _
+                        .InitialDirectory = clsCommon.GetIniString("Option", "TemplatePath", "", _
                                                             Application.StartupPath & "\ExcelReportMaker.ini")
 
                     End If
@@ -461,7 +459,7 @@ Partial Public Class EXRMT010Form
 
                         ' A file that fails CheckProgramFile is rejected before lblTemplatePath
                         ' changes, so the previous template stays loaded.
-                        If Not CheckProgramFile(.FileName) Then
+                        If Not clsCommon.CheckProgramFile(.FileName) Then
                             If Path.GetExtension(.FileName) = ".xlsx" Then
                                 MsgBox("Excel2007がインストールされていないため、" & vbCrLf & _
                                        "開くことができません。", _
@@ -493,7 +491,7 @@ Partial Public Class EXRMT010Form
                         If File.Exists(lblAccessPath.Text) Then
                             .InitialDirectory = Path.GetDirectoryName(lblAccessPath.Text)
                         Else
-                            .InitialDirectory = GetIniString("Option", "TemplatePath", "", _
+                            .InitialDirectory = clsCommon.GetIniString("Option", "TemplatePath", "", _
                                                                 Application.StartupPath & "\ExcelReportMaker.ini")
 
                         End If
@@ -503,7 +501,7 @@ Partial Public Class EXRMT010Form
                             ' Only .accdb files go through CheckProgramFile. A .mdb file is
                             ' accepted without it.
                             If Path.GetExtension(.FileName) = ".accdb" Then
-                                If Not CheckProgramFile(.FileName) Then
+                                If Not clsCommon.CheckProgramFile(.FileName) Then
                                     MsgBox("Access2007がインストールされていないため、" & vbCrLf & _
                                            "接続することができません。", _
                                            MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
@@ -528,7 +526,7 @@ Partial Public Class EXRMT010Form
                         If File.Exists(lblAccessPath.Text) Then
                             .InitialDirectory = Path.GetDirectoryName(lblAccessPath.Text)
                         Else
-                            .InitialDirectory = GetIniString("Option", "TemplatePath", "", _
+                            .InitialDirectory = clsCommon.GetIniString("Option", "TemplatePath", "", _
                                                                 Application.StartupPath & "\ExcelReportMaker.ini")
 
                         End If

@@ -216,7 +216,7 @@ Public Class EXRMT022Form
     Private Sub ControlKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtWord.KeyPress
         Dim ControlName As String = Me.ActiveControl.Name
 
-        If clsCommon.CheckInputKey(e.KeyChar, InputType.All) = False Then
+        If clsCommon.CheckInputKey(e.KeyChar, CommonClass.InputType.All) = False Then
             e.Handled = True
         End If
 
