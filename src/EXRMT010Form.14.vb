@@ -334,11 +334,11 @@ Partial Public Class EXRMT010Form
 
                 ' グループタイプの場合、列選択要
                 If wrkBack2 = True Then
-                    ' Which group fields are required follows the value selected in
-                    ' cboReportRowSetup. A level-n value needs group fields n down to 1 all
+                    ' Which group fields are required follows the marker of this run. A
+                    ' level-n value needs group fields n down to 1 all
                     ' filled, checked from the deepest level upward, so focus goes to the deepest
                     ' empty field.
-                    Select Case cboReportRowSetup.SelectedValue
+                    Select Case rowSetup
                         Case "[GH1]", "[GF1]"
                             If cboReportGroupName1.Text = "" Then
                                 tabTableInfo.SelectedTab = tabReport

@@ -627,10 +627,10 @@ Partial Public Class EXRMT010Form
 	'********************************************************************************
 	Private Sub tabTableInfo_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles tabTableInfo.Selecting
 		If rdbDatabase4.Checked = True Then
-			' Selecting fires before the tab changes, so SelectedTab is still the tab being left,
-			' not the one being chosen. With rdbDatabase4 checked, moving away from the Sub1 or
+			' Selecting fires before the tab changes, so e.TabPage is the tab being chosen. With
+			' rdbDatabase4 checked, moving to the Sub1 or
 			' Sub2 tab is cancelled.
-			If tabTableInfo.SelectedTab.Name = tabSub1.Name Or tabTableInfo.SelectedTab.Name = tabSub2.Name Then
+			If e.TabPage.Name = tabSub1.Name Or e.TabPage.Name = tabSub2.Name Then
 				e.Cancel = True
 			End If
 		End If
