@@ -116,7 +116,7 @@ Public Class CommonClass
                      Lib "KERNEL32.DLL" _
                      (ByVal lpAppName As String, _
                       ByVal lpKeyName As String, _
-                      ByVal lpString As String, _
+                      <MarshalAs(UnmanagedType.LPTStr)> ByVal lpString As String, _
                       ByVal lpFileName As String) As Integer
 
     '"KERNEL32.DLL"の中にある"GetPrivateProfileInt"という関数を定義

@@ -91,7 +91,7 @@ Public Class EXRMP010Form
             If GetSetting(My.Application.Info.AssemblyName, "RegInfo", "Date", "") = " " Or clsCommon.GetRegEndDate() <> "" And clsCommon.GetRegEndDate() < Format$(DateAdd(DateInterval.Day, 14, File.GetLastWriteTime(Application.ExecutablePath)), "yyyy/MM/dd") Then
 
                 Dim strKey, strDate As String
-                strKey = "<ENCRYPTION_KEY>"
+                strKey = STR_REG_DATEKEY
                 strDate = clsCommon.GetDateTimeNow.ToString("yyyy/MM/dd")
                 strDate = clsCommon.GetEncryptString(strDate, strKey)
                 Call SaveSetting(My.Application.Info.AssemblyName, "RegInfo", "Date", strDate)

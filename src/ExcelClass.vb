@@ -10,7 +10,7 @@ Imports System.Runtime.InteropServices
 ''' </summary>
 Public Class ExcelClass
     'エクセル用API宣言
-    Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Declare Auto Function FindWindow Lib "user32.dll" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
     Declare Function SetForegroundWindow Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
 
     Public objApp As Object         'エクセルオブジェクト

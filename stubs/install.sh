@@ -2,7 +2,7 @@
 # Installs what this machine lacks to build, run and test the program under Mono (Debian).
 set -e
 need=""
-for p in mono-complete xvfb xauth fonts-ipafont-gothic; do
+for p in mono-complete gcc xvfb xauth fonts-ipafont-gothic; do
     dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then
