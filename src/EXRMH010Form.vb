@@ -128,10 +128,10 @@ Public Class EXRMH010Form
     ''' フォームクリア後に閉じる
     ''' </summary>
     Private Sub FormClose(ByVal intDialogResult As System.Windows.Forms.DialogResult)
-        Me.DialogResult = intDialogResult
         ' The flag must be set before Close, or FormClosing would cancel it again. After Dispose
         ' the form cannot be shown again.
         bolEndFlg = True
+        Me.DialogResult = intDialogResult
         Me.Close()
         Me.Dispose()
     End Sub

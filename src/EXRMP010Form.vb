@@ -1453,7 +1453,7 @@ Public Class EXRMP010Form
         intFileCnt = 0
 
         'ファイル確認
-        For Each strFile In Directory.GetFiles(strFolderPath, "*.xls")
+        For Each strFile In Directory.GetFiles(strFolderPath, "*.xls*")
 
             strExtension = Path.GetExtension(strFile)
 
@@ -1678,7 +1678,7 @@ Public Class EXRMP010Form
                     If (strOutputListKbn = "1" And Mid(strFolder, Len(Path.GetDirectoryName(strFolder)) + 2) = Environ("COMPUTERNAME")) Or strOutputListKbn = "2" Then
 
                         '格納先フォルダ内にEXCELファイルがある場合
-                        For Each strFile In Directory.GetFiles(strFolder, "*.xls")
+                        For Each strFile In Directory.GetFiles(strFolder, "*.xls*")
 
                             If (Path.GetExtension(strFile) = ".xls" Or Path.GetExtension(strFile) = ".xlsx") And Mid(Path.GetFileName(strFile), 1, 2) <> "~$" Then
 

@@ -188,11 +188,10 @@ Public Class EXRMP011Form
     '***********************************************************************************************
     Private Sub FormClose(ByVal intDialogResult As Windows.Forms.DialogResult)
 
-        Me.DialogResult = intDialogResult
-
         ' The flag must be set before Close, or FormClosing would cancel this close and call
         ' FormClose again.
         bolEndFlg = True
+        Me.DialogResult = intDialogResult
 
         ' フォームクローズ
         Me.Close()

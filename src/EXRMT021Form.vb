@@ -748,10 +748,10 @@ Public Class EXRMT021Form
         ' closes.
         Call PublicModule.clsCommon.OwnerFormVisible(Me, True)     'オーナー表示
 
-        Me.DialogResult = intDialogResult
         ' The flag must be set before Close. Close raises FormClosing again, and while the flag is
         ' still False that handler cancels the close and calls FormClose a second time.
         bolEndFlg = True                    'Close時のメッセージ出し抑止
+        Me.DialogResult = intDialogResult
 
         Me.Close()
         ' Close on a modal dialog does not dispose it, so it is disposed here. GroupCode and

@@ -172,10 +172,9 @@ Public Class EXRMT022Form
 #Region " 内部メソッド "
     Private Sub FormClose(ByVal intDialogResult As DialogResult)
         'ダイアログ戻り情報のセット
-        Me.DialogResult = intDialogResult
-
         '終了フラグを立てる
         bolEndFlg = True
+        Me.DialogResult = intDialogResult
 
         ' The flag is already set, so FormClosing lets this close through. The properties stay
         ' readable after Dispose because they only return fields.

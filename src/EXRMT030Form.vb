@@ -290,10 +290,10 @@ Public Class EXRMT030Form
     Private Sub FormClose(ByVal intDialogResult As DialogResult)
 
         ' DialogResult is set before closing so that ShowDialog returns this value to the caller.
-        Me.DialogResult = intDialogResult
         ' This flag must be set before Close. Close raises FormClosing again, and without the flag
         ' that handler would cancel and call FormClose again.
         bolEndFlg = True
+        Me.DialogResult = intDialogResult
 
         '画面クローズ
         Me.Close()
