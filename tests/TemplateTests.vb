@@ -1,0 +1,185 @@
+Imports System.IO
+Imports NPOI.SS.UserModel
+Imports NPOI.XSSF.UserModel
+
+' Templates and reports: a layout workbook is designed in 帳票設定 (open, row markers, group item,
+' Excel保存), then chosen in the main window and output as a report with the Access data.
+Public Class TemplateTests
+
+    Private Shared strTemplate As String
+
+    ' The layout as a user would type it: title, headings, a group header per customer,
+    ' a detail row per order, the customer's total, and an input item in the footer.
+    Public Shared Function MakeLayout(ByVal strFile As String) As String
+        Dim objBook As New XSSFWorkbook()
+        Dim objSheet As ISheet = objBook.CreateSheet("売上")
+        Dim arrRow As String()() = {
+            New String() {"売上一覧"},
+            New String() {"得意先", "受注No", "金額"},
+            New String() {"tbl[ORDERS.CUST_CD]"},
+            New String() {"", "tbl[ORDERS.ORDER_NO]", "tbl[ORDERS.AMOUNT]"},
+            New String() {"小計", "tbl件数[ORDERS.ORDER_NO]", "tbl合計[ORDERS.AMOUNT]"},
+            New String() {"担当", "inp[担当者]"}}
+        For r As Integer = 0 To arrRow.Length - 1
+            Dim objRow As IRow = If(objSheet.GetRow(r), objSheet.CreateRow(r))
+            For c As Integer = 0 To arrRow(r).Length - 1
+                If arrRow(r)(c) <> "" Then objRow.CreateCell(c).SetCellValue(arrRow(r)(c))
+            Next
+        Next
+        Using objStream As New FileStream(strFile, FileMode.Create)
+            objBook.Write(objStream)
+        End Using
+        Return strFile
+    End Function
+
+    Public Shared Function OpenBook(ByVal strFile As String) As IWorkbook
+        Using objStream As New MemoryStream(File.ReadAllBytes(strFile))
+            Return WorkbookFactory.Create(objStream)
+        End Using
+    End Function
+
+    Public Shared Function Text(ByVal objSheet As ISheet, ByVal intRow As Integer, ByVal intColumn As Integer) As String
+        Dim objCell As ICell = objSheet.GetRow(intRow - 1)?.GetCell(intColumn - 1)
+        If objCell Is Nothing Then Return ""
+        If objCell.CellType = CellType.Numeric Then Return objCell.NumericCellValue.ToString()
+        Return objCell.ToString()
+    End Function
+
+    ' Row markers through 行設定, as the user picks rows and a marker.
+    Private Shared Sub SetRows(ByVal frmDesigner As EXRMT010Form, ByVal intStart As Integer, ByVal intEnd As Integer, ByVal strMarker As String)
+        frmDesigner.txtReportStartRow.Text = CStr(intStart)
+        frmDesigner.txtReportEndRow.Text = CStr(intEnd)
+        frmDesigner.cboReportRowSetup.SelectedValue = strMarker
+        Assert.Empty(WithDialogs(Sub(f)
+                                 End Sub, Sub() CallPrivate(frmDesigner, "ReportRowSetup")))
+    End Sub
+
+    ' 帳票設定 from the start: open the layout, connect, choose the fields, mark the rows, save.
+    Public Shared Function DesignedTemplate() As String
+        If strTemplate IsNot Nothing Then Return strTemplate
+        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, "売上一覧.xlsx"))
+        Dim frmDesigner As EXRMT010Form = OpenDesigner(strFile)
+        Try
+            Connect(frmDesigner, SourceKind.Access, MakeSource(SourceKind.Access))
+            SetMainTable(frmDesigner, "ORDERS", {"CUST_CD", "ORDER_NO", "AMOUNT"}, "ORDER_DATE", ">=", "[※開始日]")
+            GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainSortNo").Value = "1"
+            GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo").Value = "2"
+            frmDesigner.tabTableInfo.SelectedTab = frmDesigner.tabReport
+            frmDesigner.cboReportGroupName1.Text = "ORDERS.CUST_CD"
+            SetRows(frmDesigner, 1, 2, "[RH]")
+            SetRows(frmDesigner, 3, 3, "[GH1]")
+            SetRows(frmDesigner, 4, 4, "[DT]")
+            SetRows(frmDesigner, 5, 5, "[GF1]")
+            SetRows(frmDesigner, 6, 6, "[RF]")
+            Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
+                                                            End Sub, Sub() CallPrivate(frmDesigner, "ReportExcelSave"))
+            Assert.True(CBool(Field(frmDesigner, "bolSaveFlg")), String.Join(" / ", lstMessage))
+        Finally
+            CloseDesigner(frmDesigner)
+        End Try
+        strTemplate = strFile
+        Return strFile
+    End Function
+
+    Private Shared Function SystemValue(ByVal objSheet As ISheet, ByVal strKey As String) As String
+        For r As Integer = 0 To objSheet.LastRowNum
+            If Text(objSheet, r + 1, 1) = strKey Then Return Text(objSheet, r + 1, 2)
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub Job_SaveTemplate_WritesMarkersAndTheHiddenSystemSheet()
+        Dim objBook As IWorkbook = OpenBook(DesignedTemplate())
+        Dim objLayout As ISheet = objBook.GetSheet("売上")
+        Assert.Equal("[RH]", Text(objLayout, 1, 1))
+        Assert.Equal("売上一覧", Text(objLayout, 1, 2))
+        Assert.Equal("[GF1]", Text(objLayout, 5, 1))
+        Dim objSystem As ISheet = objBook.GetSheet("system")
+        Assert.True(objBook.IsSheetHidden(objBook.GetSheetIndex(objSystem)))
+        Assert.Equal({"1", "2", "0", "0", "3", "3", "4", "4", "5", "5", "6", "6"},
+                     {"RHStartRow=", "RHEndRow=", "PHStartRow=", "PHEndRow=", "GH1StartRow=", "GH1EndRow=", "DTStartRow=", "DTEndRow=",
+                      "GF1StartRow=", "GF1EndRow=", "RFStartRow=", "RFEndRow="}.Select(Function(k) SystemValue(objSystem, k)))
+        Assert.Equal("3", SystemValue(objSystem, "Database="))
+        Assert.Equal("para[※開始日]", SystemValue(objSystem, "Joken1="))
+        Assert.Equal("inp[担当者]", SystemValue(objSystem, "Input1="))
+        Assert.Equal("ORDERS.CUST_CD", SystemValue(objSystem, "GroupName1="))
+    End Sub
+
+    <Fact>
+    Public Sub Job_OpenTemplateInDesigner_RestoresLayoutAndSettings()
+        Dim frmDesigner As EXRMT010Form = OpenDesigner(DesignedTemplate())
+        Try
+            With frmDesigner
+                Assert.Equal("[GH1]", .grdReportExcel(1, 3).Value)
+                Assert.Equal("tbl[ORDERS.AMOUNT]", .grdReportExcel(4, 4).Value)
+                Assert.True(.rdbDatabase3.Checked)
+                Assert.Equal("ORDERS", .cboMainTable.Text)
+                Assert.Equal(True, GridRow(.grdMainTable, "colMainName", "AMOUNT").Cells("colMainOutput").Value)
+                Assert.Equal("ORDERS.CUST_CD", .cboReportGroupName1.Text)
+                ' 再読込: the layout comes again from the file, markers included.
+                .grdReportExcel(2, 1).Value = "変更"
+                CallPrivate(frmDesigner, "ReportExcelRead", False)
+                Assert.Equal("売上一覧", .grdReportExcel(2, 1).Value)
+                Assert.Equal("[RH]", .grdReportExcel(1, 1).Value)
+            End With
+        Finally
+            CloseDesigner(frmDesigner)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GroupRowsWithoutTheirGroupItem_AreRefusedWhateverTheToolbarShows()
+        Dim frmDesigner As EXRMT010Form = OpenDesigner(DesignedTemplate())
+        Try
+            frmDesigner.cboReportGroupName1.Text = ""
+            frmDesigner.cboReportRowSetup.SelectedValue = "[DT]"
+            Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
+                                                            End Sub, Sub() Assert.False(CBool(CallPrivate(frmDesigner, "ReportExcelInputCheck"))))
+            Assert.Equal({"グループ項目1が未指定です。"}, lstMessage)
+        Finally
+            CloseDesigner(frmDesigner)
+        End Try
+    End Sub
+
+    ' The main window: choose the template in the tree; its conditions and input items are listed.
+    Private Shared Function SelectTemplate() As EXRMP010Form
+        Dim frmMain As EXRMP010Form = MainForm()
+        CallPrivate(frmMain, "TemplateListSet", True)
+        frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(DesignedTemplate(), True)(0)
+        CallPrivate(frmMain, "TemplateListSelect", False)
+        Return frmMain
+    End Function
+
+    <Fact>
+    Public Sub Job_SelectTemplate_ListsConditionsAndInputItems()
+        Dim frmMain As EXRMP010Form = SelectTemplate()
+        Assert.Equal("売上一覧.xlsx", frmMain.lblTemplateFile.Text)
+        Assert.Equal({"para[※開始日]", "inp[担当者]"}, frmMain.grdList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("colJokenName").Value)).Where(Function(n) n IsNot Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub Job_OutputReport_GroupsTotalsAndInputItems()
+        Dim frmMain As EXRMP010Form = SelectTemplate()
+        GridRow(frmMain.grdList, "colJokenName", "para[※開始日]").Cells("colNaiyo").Value = "2024/04/01"
+        GridRow(frmMain.grdList, "colJokenName", "inp[担当者]").Cells("colNaiyo").Value = "山田"
+        Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
+                                                        End Sub, Sub() CallPrivate(frmMain, "DataOutput"))
+        Assert.Empty(lstMessage)
+        Dim strReport As String = Path.Combine(OutputFolder, Environ("COMPUTERNAME"), "売上一覧.xlsx")
+        Dim objBook As IWorkbook = OpenBook(strReport)
+        Assert.Equal(1, objBook.NumberOfSheets)
+        Dim objSheet As ISheet = objBook.GetSheetAt(0)
+        Dim lstLine As New List(Of String)
+        For r As Integer = 1 To objSheet.LastRowNum + 1
+            lstLine.Add(String.Join("|", Enumerable.Range(1, 3).Select(Function(c) Text(objSheet, r, c))))
+        Next
+        Assert.Equal({"売上一覧||", "得意先|受注No|金額",
+                      "C1||", "|2|800", "小計|1|800",
+                      "C2||", "|3|500", "小計|1|500",
+                      "C9||", "|4|300", "小計|1|300",
+                      "担当|山田|"}, lstLine)
+        Assert.Contains("売上一覧.xlsx", frmMain.grdOutputList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+End Class
