@@ -66,6 +66,7 @@ Public Class TemplateTests
             GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo").Value = "2"
             frmDesigner.tabTableInfo.SelectedTab = frmDesigner.tabReport
             frmDesigner.cboReportGroupName1.Text = "ORDERS.CUST_CD"
+            frmDesigner.chkReportPageKey1.Checked = True
             SetRows(frmDesigner, 1, 2, "[RH]")
             SetRows(frmDesigner, 3, 3, "[GH1]")
             SetRows(frmDesigner, 4, 4, "[DT]")
@@ -133,6 +134,7 @@ Public Class TemplateTests
         Dim frmDesigner As EXRMT010Form = OpenDesigner(DesignedTemplate())
         Try
             frmDesigner.cboReportGroupName1.Text = ""
+            frmDesigner.chkReportPageKey1.Checked = False
             frmDesigner.cboReportRowSetup.SelectedValue = "[DT]"
             Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
                                                             End Sub, Sub() Assert.False(CBool(CallPrivate(frmDesigner, "ReportExcelInputCheck"))))
@@ -179,7 +181,49 @@ Public Class TemplateTests
                       "C2||", "|3|500", "小計|1|500",
                       "C9||", "|4|300", "小計|1|300",
                       "担当|山田|"}, lstLine)
+        ' A new page for each customer after the first (改頁 of group item 1).
+        Assert.Equal({4, 7}, objSheet.RowBreaks)
         Assert.Contains("売上一覧.xlsx", frmMain.grdOutputList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub Output_WithNoMatchingRows_StopsWithAMessage()
+        Dim frmMain As EXRMP010Form = SelectTemplate()
+        GridRow(frmMain.grdList, "colJokenName", "para[※開始日]").Cells("colNaiyo").Value = "2030/01/01"
+        Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
+                                                        End Sub, Sub() CallPrivate(frmMain, "DataOutput"))
+        Assert.Equal({"該当データが存在しません。"}, lstMessage)
+    End Sub
+
+    <Fact>
+    Public Sub TemplateNeverDesigned_IsRefused()
+        Dim frmMain As EXRMP010Form = MainForm()
+        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, "未設定.xlsx"))
+        CallPrivate(frmMain, "TemplateListSet", True)
+        frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(strFile, True)(0)
+        Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
+                                                        End Sub, Sub() CallPrivate(frmMain, "TemplateListSelect", False))
+        Assert.Equal({"帳票設定されていないテンプレートファイルは処理できません。"}, lstMessage)
+    End Sub
+
+    <Fact>
+    Public Sub Job_OpenOutputFile_StartsExcelWithTheFile()
+        Job_OutputReport_GroupsTotalsAndInputItems()
+        ' An Excel.exe of the test's own on the PATH records what it is asked to open.
+        Dim strFolder As String = NewFolder()
+        File.WriteAllText(Path.Combine(strFolder, "Excel.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & strFolder & "/args.txt""" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(strFolder, "Excel.exe") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", strFolder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim frmMain As EXRMP010Form = MainForm()
+        frmMain.grdOutputList.CurrentCell = frmMain.grdOutputList(0, 0)
+        frmMain.grdOutputList.Rows(0).Selected = True
+        CallPrivate(frmMain, "OutputFileOpen")
+        Dim strArgs As String = Path.Combine(strFolder, "args.txt")
+        For i As Integer = 1 To 50
+            If File.Exists(strArgs) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal(Path.Combine(OutputFolder, Environ("COMPUTERNAME"), "売上一覧.xlsx") & " /e", File.ReadAllText(strArgs).Trim())
     End Sub
 
 End Class
