@@ -31,6 +31,7 @@ Partial Class EXRMT020Form
         '
         'cmdAdd
         '
+        Me.cmdAdd.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdAdd.Location = New System.Drawing.Point(340, 4)
         Me.cmdAdd.Name = "cmdAdd"
         Me.cmdAdd.Size = New System.Drawing.Size(80, 24)
@@ -40,6 +41,7 @@ Partial Class EXRMT020Form
         '
         'cmdEdit
         '
+        Me.cmdEdit.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdEdit.Location = New System.Drawing.Point(340, 34)
         Me.cmdEdit.Name = "cmdEdit"
         Me.cmdEdit.Size = New System.Drawing.Size(80, 24)
@@ -49,6 +51,7 @@ Partial Class EXRMT020Form
         '
         'cmdDelete
         '
+        Me.cmdDelete.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdDelete.Location = New System.Drawing.Point(340, 64)
         Me.cmdDelete.Name = "cmdDelete"
         Me.cmdDelete.Size = New System.Drawing.Size(80, 24)
@@ -58,6 +61,7 @@ Partial Class EXRMT020Form
         '
         'cmdEnd
         '
+        Me.cmdEnd.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdEnd.Location = New System.Drawing.Point(340, 434)
         Me.cmdEnd.Name = "cmdEnd"
         Me.cmdEnd.Size = New System.Drawing.Size(80, 24)
@@ -70,6 +74,9 @@ Partial Class EXRMT020Form
         Me.grdList.AllowUserToAddRows = False
         Me.grdList.AllowUserToDeleteRows = False
         Me.grdList.AllowUserToResizeRows = False
+        Me.grdList.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.grdList.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(232, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(210, Byte), Integer))
         Me.grdList.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.grdList.ClipboardCopyMode = System.Windows.Forms.DataGridViewClipboardCopyMode.Disable

@@ -1,6 +1,6 @@
 #!/bin/bash
 # Installs and starts what this machine lacks to build, run and test the program under Mono (Debian):
-# Mono, gcc, Xvfb, Japanese fonts; the .xls/.xlsx associations Excel's installer would register
+# Mono, gcc, Xvfb, Japanese fonts ("ＭＳ ゴシック" shown as IPAGothic); the .xls/.xlsx associations Excel's installer would register
 # (HKEY_CLASSES_ROOT in Mono's registry); a CUPS scheduler with one queue that discards what it gets.
 set -e
 need=""
@@ -10,6 +10,19 @@ done
 if [ -n "$need" ]; then
     apt-get update >/dev/null
     DEBIAN_FRONTEND=noninteractive apt-get install -y --no-install-recommends $need >/dev/null
+fi
+
+# The forms' Japanese fonts, with metrics like Windows' (the forms scale by font).
+if [ ! -f /etc/fonts/local.conf ]; then
+    cat > /etc/fonts/local.conf <<'XML'
+<?xml version="1.0"?><!DOCTYPE fontconfig SYSTEM "fonts.dtd">
+<fontconfig>
+  <match target="pattern"><test name="family" qual="any"><string>ＭＳ ゴシック</string></test>
+    <edit name="family" mode="assign" binding="strong"><string>IPAGothic</string></edit></match>
+  <match target="pattern"><test name="family" qual="any"><string>MS UI Gothic</string></test>
+    <edit name="family" mode="assign" binding="strong"><string>IPAPGothic</string></edit></match>
+</fontconfig>
+XML
 fi
 
 root="${MONO_REGISTRY_PATH:-/etc/mono/registry}/ClassesRoot"
