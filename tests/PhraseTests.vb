@@ -89,4 +89,25 @@ Public Class PhraseTests
         frmGroup.cmdEnd.PerformClick()
     End Sub
 
+    <Fact>
+    Public Sub Job_InputItemEditor_InsertsPhrasesOfTheGroupNamedLikeTheItem()
+        Dim frmGroup As New EXRMT020Form()
+        frmGroup.Show(MainForm())
+        SaveGroup(frmGroup, "DataAdd", "担当者", "山田 太郎")
+        frmGroup.cmdEnd.PerformClick()
+
+        Dim frmMain As EXRMP010Form = TemplateTests.SelectTemplate()
+        Dim objRow As DataGridViewRow = GridRow(frmMain.grdList, "colJokenName", "inp[担当者]")
+        frmMain.grdList.CurrentCell = objRow.Cells("colNaiyo")
+        WithDialogs(Sub(f)
+                        Dim frmEdit As EXRMP011Form = TryCast(f, EXRMP011Form)
+                        If frmEdit Is Nothing Then Return
+                        Assert.Equal("担当者", frmEdit.cboGroupName.Text)
+                        frmEdit.grdList.CurrentCell = frmEdit.grdList(0, 0)
+                        CallPrivate(frmEdit, "NaiyoWordSet")
+                        frmEdit.cmdOk.PerformClick()
+                    End Sub, Sub() CallPrivate(frmMain, "OpenNaiyoEditForm"))
+        Assert.Equal("山田 太郎", objRow.Cells("colNaiyo").Value)
+    End Sub
+
 End Class

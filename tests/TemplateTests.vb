@@ -145,10 +145,11 @@ Public Class TemplateTests
     End Sub
 
     ' The main window: choose the template in the tree; its conditions and input items are listed.
-    Private Shared Function SelectTemplate() As EXRMP010Form
+    Friend Shared Function SelectTemplate() As EXRMP010Form
+        Dim strFile As String = DesignedTemplate()
         Dim frmMain As EXRMP010Form = MainForm()
         CallPrivate(frmMain, "TemplateListSet", True)
-        frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(DesignedTemplate(), True)(0)
+        frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(strFile, True)(0)
         CallPrivate(frmMain, "TemplateListSelect", False)
         Return frmMain
     End Function
