@@ -477,8 +477,9 @@ Namespace Global.ExcelReportMaker.ExcelStandIn
                         If objCell IsNot Nothing Then
                             If objCell.CellType = CellType.Formula Then
                                 strValue = "=" & ToR1C1(objCell.CellFormula, r, c)
-                            ElseIf CellValue(objCell) IsNot Nothing Then
-                                strValue = CStr(If(TypeOf CellValue(objCell) Is Date, objCell.NumericCellValue, CellValue(objCell)))
+                            Else
+                                Dim objValue As Object = CellValue(objCell)
+                                If objValue IsNot Nothing Then strValue = CStr(If(TypeOf objValue Is Date, objCell.NumericCellValue, objValue))
                             End If
                         End If
                         arrValue.SetValue(strValue, r - intRow1 + 1, c - intColumn1 + 1)

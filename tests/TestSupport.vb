@@ -95,10 +95,6 @@ Public Module TestSupport
         Loop
     End Function
 
-    Public Sub SetField(ByVal obj As Object, ByVal strName As String, ByVal objValue As Object)
-        obj.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(obj, objValue)
-    End Sub
-
     ' Calls a private method of the program, as its own event handlers do.
     Public Function CallPrivate(ByVal obj As Object, ByVal strName As String, ParamArray arrArgument As Object()) As Object
         Try
