@@ -95,6 +95,12 @@ Public Module TestSupport
         Loop
     End Function
 
+    ' A window message as the control receives it from the system (mouse, keys).
+    Public Sub SendMessage(ByVal objControl As Control, ByVal intMsg As Integer, ByVal intWParam As Integer, ByVal objPoint As Drawing.Point)
+        Dim m As Message = Message.Create(objControl.Handle, intMsg, New IntPtr(intWParam), New IntPtr(objPoint.Y << 16 Or objPoint.X))
+        CallPrivate(objControl, "WndProc", m)
+    End Sub
+
     ' Calls a private method of the program, as its own event handlers do.
     Public Function CallPrivate(ByVal obj As Object, ByVal strName As String, ParamArray arrArgument As Object()) As Object
         Try

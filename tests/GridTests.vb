@@ -1,0 +1,91 @@
+Imports System.IO
+
+' The program's grids (DataGridViewEx) as a user works them: a cell's menu on a right click, an
+' edit committed through the program's parsing, Enter on a read-only list.
+Public Class GridTests
+
+    Private Const WM_KEYDOWN As Integer = &H100
+    Private Const WM_CHAR As Integer = &H102
+    Private Const WM_RBUTTONDOWN As Integer = &H204
+    Private Const WM_RBUTTONUP As Integer = &H205
+
+    <Fact>
+    Public Sub RightClickOnAnInputItem_ShowsTheMenuTheProgramAttached()
+        Dim frmMain As EXRMP010Form = TemplateTests.SelectTemplate()
+        Dim objRow As DataGridViewRow = GridRow(frmMain.grdList, "colJokenName", "inp[担当者]")
+        Dim objRect As Drawing.Rectangle = frmMain.grdList.GetCellDisplayRectangle(frmMain.colNaiyo.Index, objRow.Index, False)
+        Dim objPoint As New Drawing.Point(objRect.X + 5, objRect.Y + 5)
+        SendMessage(frmMain.grdList, WM_RBUTTONDOWN, 2, objPoint)
+        SendMessage(frmMain.grdList, WM_RBUTTONUP, 0, objPoint)
+        Try
+            Assert.True(frmMain.mnuNaiyo.Visible)
+        Finally
+            frmMain.mnuNaiyo.Close()
+        End Try
+    End Sub
+
+    ' A condition value typed on a text column is quoted, and 昇順 chosen from the list is stored
+    ' as its code: the preview keeps customer C1's orders in ascending order.
+    <Fact>
+    Public Sub Job_EditsAreCommittedThroughTheProgramsParsing()
+        Dim frmDesigner As EXRMT010Form = OpenDesigner()
+        Try
+            Connect(frmDesigner, SourceKind.Access, MakeSource(SourceKind.Access))
+            SetMainTable(frmDesigner, "ORDERS", {"ORDER_NO"}, "CUST_CD", "=", "")
+            With frmDesigner.grdMainTable
+                .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainJokenValue1")
+                .BeginEdit(True)
+                .EditingControl.Text = "C1"
+                .EndEdit()
+                Assert.Equal("'C1'", .CurrentCell.Value)
+                .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo")
+                .BeginEdit(True)
+                .EditingControl.Text = "1000"
+                .EndEdit()
+                Assert.Equal("", .CurrentCell.Value)
+                .BeginEdit(True)
+                .EditingControl.Text = "1"
+                .EndEdit()
+                .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSort")
+                .BeginEdit(True)
+                CType(.EditingControl, ComboBox).SelectedIndex = CType(.EditingControl, ComboBox).FindStringExact("昇順")
+                .EndEdit()
+                Assert.Equal("1", .CurrentCell.Value)
+            End With
+            Assert.Equal({"1", "2"}, Preview(frmDesigner))
+        Finally
+            CloseDesigner(frmDesigner)
+        End Try
+    End Sub
+
+    ' Enter on the middle phrase of a group opens that phrase in the phrase editor.
+    <Fact>
+    Public Sub EnterOnAPhraseRow_OpensThatPhrase()
+        MainForm()
+        Dim strWordIni As String = Path.Combine(TemplateFolder, "WordGroup_90.ini")
+        clsCommon.SetIniString("Word", "Count", "3", strWordIni)
+        For i As Integer = 1 To 3
+            clsCommon.SetIniString("Word", "Word" & i, "定型文" & i & "^True^", strWordIni)
+        Next
+        Dim frmWord As New EXRMT021Form With {.GroupCode = "90", .GroupName = "挨拶"}
+        frmWord.Show(MainForm())
+        Dim strOpened As String = Nothing
+        Try
+            frmWord.grdList.CurrentCell = frmWord.grdList(frmWord.colWord.Index, 1)
+            WithDialogs(Sub(f)
+                            Dim frmEdit As EXRMT022Form = TryCast(f, EXRMT022Form)
+                            If frmEdit Is Nothing Then Return
+                            strOpened = frmEdit.txtWord.Text
+                            frmEdit.cmdCancel.PerformClick()
+                        End Sub, Sub()
+                                     SendMessage(frmWord.grdList, WM_KEYDOWN, Keys.Enter, Drawing.Point.Empty)
+                                     SendMessage(frmWord.grdList, WM_CHAR, 13, Drawing.Point.Empty)
+                                 End Sub)
+            Assert.Equal("定型文2", strOpened)
+        Finally
+            frmWord.Dispose()
+            File.Delete(strWordIni)
+        End Try
+    End Sub
+
+End Class
