@@ -575,15 +575,15 @@ Partial Public Class EXRMT010Form
                         ' 型が日付型なら値の前後に日付指定を付ける
                         If .Cells(colMainTypeKbn.Name).Value = "3" Then
                             ' Date values: Oracle wraps the value in to_date(' ... ','YYYY-MM-DD
-                            ' HH24:MI:SS'), SQL Server takes it as written, and Excel and Access
+                            ' HH24:MI:SS'), SQL Server in single quotes, and Excel and Access
                             ' wrap it in #.
                             bolQuotation = True
                             If bolQuotation = rdbDatabase1.Checked Then
                                 strBeforeSignpost = "to_date('"
                                 strAfterSignpost = "','YYYY-MM-DD HH24:MI:SS')"
                             ElseIf bolQuotation = rdbDatabase2.Checked Then
-                                strBeforeSignpost = ""
-                                strAfterSignpost = ""
+                                strBeforeSignpost = "'"
+                                strAfterSignpost = "'"
                             ElseIf bolQuotation = rdbDatabase3.Checked OrElse bolQuotation = rdbDatabase4.Checked Then
                                 strBeforeSignpost = "#"
                                 strAfterSignpost = "#"

@@ -77,8 +77,8 @@ Partial Public Class EXRMT010Form
                                 strStartDateStartBrackets = "to_date('"
                                 strStartDateEndBrackets = "','YYYY-MM-DD HH24:MI:SS')"
                             Case rdbDatabase2.Checked
-                                strStartDateStartBrackets = ""
-                                strStartDateEndBrackets = ""
+                                strStartDateStartBrackets = "'"
+                                strStartDateEndBrackets = "'"
                             Case rdbDatabase3.Checked
                                 strStartDateStartBrackets = "#"
                                 strStartDateEndBrackets = "#"
@@ -259,8 +259,8 @@ Partial Public Class EXRMT010Form
                                 strStartDateStartBrackets = "to_date('"
                                 strStartDateEndBrackets = "','YYYY-MM-DD HH24:MI:SS')"
                             Case rdbDatabase2.Checked
-                                strStartDateStartBrackets = ""
-                                strStartDateEndBrackets = ""
+                                strStartDateStartBrackets = "'"
+                                strStartDateEndBrackets = "'"
                             Case rdbDatabase3.Checked
                                 strStartDateStartBrackets = "#"
                                 strStartDateEndBrackets = "#"

@@ -501,6 +501,9 @@ Namespace Global.System.Data.OleDb
                             "(=|<>)\s*(YES|TRUE)\b", "$1 -1", RegexOptions.IgnoreCase), "(=|<>)\s*(NO|FALSE)\b", "$1 0", RegexOptions.IgnoreCase))
                 Case "ORACLE"
                     If strSql.Contains("(+)") Then strSql = OuterJoin(strSql)
+                Case "SQLSERVER"
+                    'a date written as text ('yyyy/MM/dd', with or without a time) compared with a column
+                    strSql = Regex.Replace(strSql, "([\w.\[\]]+)\s*(<>|<=|>=|=|<|>)\s*('\d{4}/\d{1,2}/\d{1,2}(?: \d{1,2}:\d{2}(?::\d{2})?)?')", "$1 $2 SQLSERVER_DATE($1, $3)")
             End Select
             Return strSql
         End Function
@@ -545,7 +548,7 @@ Namespace Global.System.Data.OleDb
 
     End Class
 
-    ' Oracle to_date(text, format) and SQL Server SERVERPROPERTY('productversion') as SQLite functions.
+    ' Oracle to_date(text, format), SQL Server SERVERPROPERTY('productversion') and its date comparison as SQLite functions.
     Friend Class SqlFunctions
         Private Shared bolRegistered As Boolean
 
@@ -553,6 +556,7 @@ Namespace Global.System.Data.OleDb
             If bolRegistered Then Return
             SqliteFunction.RegisterFunction(GetType(ToDate))
             SqliteFunction.RegisterFunction(GetType(ServerProperty))
+            SqliteFunction.RegisterFunction(GetType(SqlServerDate))
             bolRegistered = True
         End Sub
 
@@ -562,6 +566,17 @@ Namespace Global.System.Data.OleDb
             Public Overrides Function Invoke(ByVal args As Object()) As Object
                 If args(0) Is Nothing OrElse TypeOf args(0) Is DBNull Then Return DBNull.Value
                 Return CDate(CStr(args(0))).ToString("yyyy-MM-dd HH:mm:ss")
+            End Function
+        End Class
+
+        ' SQL Server compares a datetime column with a date written as text by date: where the column's
+        ' value is a date (kept as yyyy-MM-dd HH:mm:ss), the text is put in that form; else it stays text.
+        <SqliteFunction(Name:="SQLSERVER_DATE", Arguments:=2, FuncType:=FunctionType.Scalar)>
+        Public Class SqlServerDate
+            Inherits SqliteFunction
+            Public Overrides Function Invoke(ByVal args As Object()) As Object
+                If TypeOf args(0) Is String AndAlso Regex.IsMatch(CStr(args(0)), "^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}$") Then Return CDate(CStr(args(1))).ToString("yyyy-MM-dd HH:mm:ss")
+                Return args(1)
             End Function
         End Class
 

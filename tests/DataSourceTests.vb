@@ -56,6 +56,7 @@ Public Class DataSourceTests
 
     <Theory>
     <InlineData(SourceKind.Oracle)>
+    <InlineData(SourceKind.SqlServer)>
     <InlineData(SourceKind.Access)>
     <InlineData(SourceKind.Csv)>
     Public Sub DateCondition_KeepsTheDaysFromTheDateOn(ByVal intKind As SourceKind)

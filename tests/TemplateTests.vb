@@ -6,7 +6,7 @@ Imports NPOI.XSSF.UserModel
 ' Excel保存), then chosen in the main window and output as a report with the Access data.
 Public Class TemplateTests
 
-    Private Shared strTemplate As String
+    Private Shared ReadOnly dicTemplate As New Dictionary(Of SourceKind, String)
 
     ' The layout as a user would type it: title, headings, a group header per customer,
     ' a detail row per order, the customer's total, and an input item in the footer.
@@ -55,12 +55,12 @@ Public Class TemplateTests
     End Sub
 
     ' 帳票設定 from the start: open the layout, connect, choose the fields, mark the rows, save.
-    Public Shared Function DesignedTemplate() As String
-        If strTemplate IsNot Nothing Then Return strTemplate
-        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, "売上一覧.xlsx"))
+    Public Shared Function DesignedTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access) As String
+        If dicTemplate.ContainsKey(intKind) Then Return dicTemplate(intKind)
+        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, If(intKind = SourceKind.Access, "売上一覧.xlsx", "売上一覧" & intKind & ".xlsx")))
         Dim frmDesigner As EXRMT010Form = OpenDesigner(strFile)
         Try
-            Connect(frmDesigner, SourceKind.Access, MakeSource(SourceKind.Access))
+            Connect(frmDesigner, intKind, MakeSource(intKind))
             SetMainTable(frmDesigner, "ORDERS", {"CUST_CD", "ORDER_NO", "AMOUNT"}, "ORDER_DATE", ">=", "[※開始日]")
             GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainSortNo").Value = "1"
             GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo").Value = "2"
@@ -78,7 +78,7 @@ Public Class TemplateTests
         Finally
             CloseDesigner(frmDesigner)
         End Try
-        strTemplate = strFile
+        dicTemplate(intKind) = strFile
         Return strFile
     End Function
 
@@ -145,8 +145,8 @@ Public Class TemplateTests
     End Sub
 
     ' The main window: choose the template in the tree; its conditions and input items are listed.
-    Friend Shared Function SelectTemplate() As EXRMP010Form
-        Dim strFile As String = DesignedTemplate()
+    Friend Shared Function SelectTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access) As EXRMP010Form
+        Dim strFile As String = DesignedTemplate(intKind)
         Dim frmMain As EXRMP010Form = MainForm()
         CallPrivate(frmMain, "TemplateListSet", True)
         frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(strFile, True)(0)
@@ -161,15 +161,18 @@ Public Class TemplateTests
         Assert.Equal({"para[※開始日]", "inp[担当者]"}, frmMain.grdList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("colJokenName").Value)).Where(Function(n) n IsNot Nothing))
     End Sub
 
-    <Fact>
-    Public Sub Job_OutputReport_GroupsTotalsAndInputItems()
-        Dim frmMain As EXRMP010Form = SelectTemplate()
+    ' The date parameter keeps the orders from that day on (on SQL Server too, where the date is quoted text).
+    <Theory>
+    <InlineData(SourceKind.Access)>
+    <InlineData(SourceKind.SqlServer)>
+    Public Sub Job_OutputReport_GroupsTotalsAndInputItems(ByVal intKind As SourceKind)
+        Dim frmMain As EXRMP010Form = SelectTemplate(intKind)
         GridRow(frmMain.grdList, "colJokenName", "para[※開始日]").Cells("colNaiyo").Value = "2024/04/01"
         GridRow(frmMain.grdList, "colJokenName", "inp[担当者]").Cells("colNaiyo").Value = "山田"
         Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
                                                         End Sub, Sub() CallPrivate(frmMain, "DataOutput"))
         Assert.Empty(lstMessage)
-        Dim strReport As String = Path.Combine(OutputFolder, Environ("COMPUTERNAME"), "売上一覧.xlsx")
+        Dim strReport As String = Path.Combine(OutputFolder, Environ("COMPUTERNAME"), Path.GetFileName(DesignedTemplate(intKind)))
         Dim objBook As IWorkbook = OpenBook(strReport)
         Assert.Equal(1, objBook.NumberOfSheets)
         Dim objSheet As ISheet = objBook.GetSheetAt(0)
@@ -184,7 +187,7 @@ Public Class TemplateTests
                       "担当|山田|"}, lstLine)
         ' A new page for each customer after the first (改頁 of group item 1).
         Assert.Equal({4, 7}, objSheet.RowBreaks)
-        Assert.Contains("売上一覧.xlsx", frmMain.grdOutputList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Contains(Path.GetFileName(strReport), frmMain.grdOutputList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
     End Sub
 
     <Fact>
@@ -209,7 +212,7 @@ Public Class TemplateTests
 
     <Fact>
     Public Sub Job_OpenOutputFile_StartsExcelWithTheFile()
-        Job_OutputReport_GroupsTotalsAndInputItems()
+        Job_OutputReport_GroupsTotalsAndInputItems(SourceKind.Access)
         ' An Excel.exe of the test's own on the PATH records what it is asked to open.
         Dim strFolder As String = NewFolder()
         File.WriteAllText(Path.Combine(strFolder, "Excel.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & strFolder & "/args.txt""" & vbLf)
