@@ -6,6 +6,8 @@ Public Class GridTests
 
     Private Const WM_KEYDOWN As Integer = &H100
     Private Const WM_CHAR As Integer = &H102
+    Private Const VK_ESCAPE As Integer = &H1B
+    Private Const VK_DELETE As Integer = &H2E
     Private Const WM_RBUTTONDOWN As Integer = &H204
     Private Const WM_RBUTTONUP As Integer = &H205
 
@@ -85,6 +87,32 @@ Public Class GridTests
         Finally
             frmWord.Dispose()
             File.Delete(strWordIni)
+        End Try
+    End Sub
+
+    ' The layout grid of 帳票設定 (grid indexes are Excel's row and column numbers): Enter goes to the
+    ' next editable cell, and on the last one adds a row; Esc drops that empty last row; Delete
+    ' clears the selected cell.
+    <Fact>
+    Public Sub GridKeys_EnterMovesOnAndAddsARow_EscDropsAnEmptyLastRow_DeleteClears()
+        Dim frmDesigner As EXRMT010Form = OpenDesigner(TemplateTests.MakeLayout(Path.Combine(NewFolder(), "layout.xlsx")))
+        Dim grdLayout As DataGridView = frmDesigner.grdReportExcel
+        Try
+            frmDesigner.tabTableInfo.SelectedTab = frmDesigner.tabReport
+            grdLayout.CurrentCell = grdLayout(2, 1)
+            SendMessage(grdLayout, WM_KEYDOWN, Keys.Enter, Drawing.Point.Empty)
+            Assert.Equal(New Drawing.Point(3, 1), grdLayout.CurrentCellAddress)
+            Dim intRows As Integer = grdLayout.RowCount
+            grdLayout.CurrentCell = grdLayout(grdLayout.ColumnCount - 1, intRows - 1)
+            SendMessage(grdLayout, WM_KEYDOWN, Keys.Enter, Drawing.Point.Empty)
+            Assert.Equal(New Drawing.Point(2, intRows), grdLayout.CurrentCellAddress)
+            SendMessage(grdLayout, WM_KEYDOWN, VK_ESCAPE, Drawing.Point.Empty)
+            Assert.Equal(intRows, grdLayout.RowCount)
+            grdLayout.CurrentCell = grdLayout(2, 1)
+            SendMessage(grdLayout, WM_KEYDOWN, VK_DELETE, Drawing.Point.Empty)
+            Assert.Equal("", grdLayout(2, 1).Value)
+        Finally
+            WithDialogs(Sub(f) If IsMessageBox(f) Then Press(f, DialogResult.No), Sub() CallPrivate(frmDesigner, "FormClose"))
         End Try
     End Sub
 

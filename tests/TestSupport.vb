@@ -53,7 +53,7 @@ Public Module TestSupport
                                               Dim objForm As Form = f
                                               f.BeginInvoke(New Action(Sub()
                                                                            answer(objForm)
-                                                                           If IsMessageBox(objForm) AndAlso objForm.Visible Then CType(Field(objForm, "buttons"), Button())(0).PerformClick()
+                                                                           If IsMessageBox(objForm) AndAlso objForm.Visible AndAlso objForm.DialogResult = DialogResult.None Then CType(Field(objForm, "buttons"), Button())(0).PerformClick()
                                                                        End Sub))
                                           Next
                                       End Sub
@@ -67,11 +67,9 @@ Public Module TestSupport
         Return f.GetType().Name = "MessageBoxForm"
     End Function
 
-    ' Presses the message box's button for result (Yes, No, OK ...).
+    ' Answers the message box with result (Yes, No, OK ...), as its button for that result does.
     Public Sub Press(ByVal f As Form, ByVal result As DialogResult)
-        For Each objButton As Button In CType(Field(f, "buttons"), Button())
-            If objButton IsNot Nothing AndAlso objButton.DialogResult = result Then objButton.PerformClick() : Return
-        Next
+        f.DialogResult = result
     End Sub
 
     ' The program's registry values (RegInfo), read and written as its own GetSetting/SaveSetting
@@ -99,6 +97,10 @@ Public Module TestSupport
     Public Sub SendMessage(ByVal objControl As Control, ByVal intMsg As Integer, ByVal intWParam As Integer, ByVal objPoint As Drawing.Point)
         Dim m As Message = Message.Create(objControl.Handle, intMsg, New IntPtr(intWParam), New IntPtr(objPoint.Y << 16 Or objPoint.X))
         CallPrivate(objControl, "WndProc", m)
+    End Sub
+
+    Public Sub SetField(ByVal obj As Object, ByVal strName As String, ByVal objValue As Object)
+        obj.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(obj, objValue)
     End Sub
 
     ' Calls a private method of the program, as its own event handlers do.
