@@ -22,8 +22,9 @@ Partial Class DataGridViewEx
         If m.Msg = WM_CONTEXTMENU Then
             Dim objPoint As Point = PointToClient(New Point(m.LParam.ToInt32() And &HFFFF, m.LParam.ToInt32() >> 16))
             Dim objHit As HitTestInfo = HitTest(objPoint.X, objPoint.Y)
-            If objHit.RowIndex >= 0 AndAlso objHit.ColumnIndex >= 0 AndAlso Me(objHit.ColumnIndex, objHit.RowIndex).ContextMenuStrip IsNot Nothing Then
-                Me(objHit.ColumnIndex, objHit.RowIndex).ContextMenuStrip.Show(Me, objPoint)
+            Dim objMenu As ContextMenuStrip = If(objHit.RowIndex < 0 OrElse objHit.ColumnIndex < 0, Nothing, Me(objHit.ColumnIndex, objHit.RowIndex).ContextMenuStrip)
+            If objMenu IsNot Nothing Then
+                objMenu.Show(Me, objPoint)
                 Return
             End If
         End If
@@ -58,10 +59,11 @@ Partial Class DataGridViewEx
         Dim objArgs As New DataGridViewCellParsingEventArgs(e.RowIndex, e.ColumnIndex, e.FormattedValue, objCell.ValueType, objCell.InheritedStyle)
         OnCellParsing(objArgs)
         Dim cboEdit As ComboBox = TryCast(EditingControl, ComboBox)
+        Dim intItem As Integer = If(cboEdit Is Nothing OrElse cboEdit.ValueMember = "", -1, cboEdit.FindStringExact(CStr(objArgs.Value)))
         If objArgs.ParsingApplied Then
             objParsedValue = objArgs.Value
-        ElseIf cboEdit IsNot Nothing AndAlso cboEdit.ValueMember <> "" AndAlso cboEdit.FindStringExact(CStr(objArgs.Value)) >= 0 Then
-            cboEdit.SelectedIndex = cboEdit.FindStringExact(CStr(objArgs.Value))
+        ElseIf intItem >= 0 Then
+            cboEdit.SelectedIndex = intItem
             objParsedValue = cboEdit.SelectedValue
         Else
             objParsedValue = objCell.ParseFormattedValue(objArgs.Value, objArgs.InheritedCellStyle, Nothing, Nothing)
@@ -92,10 +94,10 @@ Partial Class DataGridViewEx
     End Sub
 
     Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+        Dim chkCell As DataGridViewCheckBoxCell = If(e.RowIndex < 0 OrElse e.ColumnIndex < 0, Nothing, TryCast(Me(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell))
         Dim bolChecked As Boolean
-        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Me(e.ColumnIndex, e.RowIndex) Is DataGridViewCheckBoxCell AndAlso
-            TypeOf Me(e.ColumnIndex, e.RowIndex).Value Is String AndAlso Boolean.TryParse(CStr(Me(e.ColumnIndex, e.RowIndex).Value), bolChecked) Then
-            Me(e.ColumnIndex, e.RowIndex).Value = bolChecked
+        If chkCell IsNot Nothing AndAlso TypeOf chkCell.Value Is String AndAlso Boolean.TryParse(CStr(chkCell.Value), bolChecked) Then
+            chkCell.Value = bolChecked
             Return
         End If
         MyBase.OnCellValueChanged(e)
