@@ -744,7 +744,7 @@ Public Class CommonClass
 
             Case "02"                                       '2月の場合
 
-                If CInt(Mid(strDate, 1, 4)) Mod 4 = 0 Then  '閏年の場合
+                If Date.IsLeapYear(CInt(Mid(strDate, 1, 4))) Then  '閏年の場合
                     Return "29"
                 Else                                        '閏年でない場合
                     Return "28"

@@ -309,15 +309,15 @@ Public Class DataGridViewEx
                             Select Case strEditType
                                 Case "DataGridViewTextBoxEditingControl"
                                     ' A Nothing value compares equal to "" here, so an untouched
-                                    ' text cell counts as empty.
-                                    If Rows.Item(CurrentCell.RowIndex).Cells(i).Value <> "" Then
+                                    ' text cell counts as empty. A number is compared as its text.
+                                    If Convert.ToString(Rows.Item(CurrentCell.RowIndex).Cells(i).Value) <> "" Then
                                         boolValue = True
                                         Exit For
                                     End If
                                 Case "DataGridViewComboBoxEditingControl"
                                     Dim cbo As DataGridViewComboBoxCell = DirectCast(Rows.Item(CurrentCell.RowIndex).Cells(i), DataGridViewComboBoxCell)
                                     If cbo.DataSource Is Nothing Then
-                                        If Rows.Item(CurrentCell.RowIndex).Cells(i).Value <> "" Then
+                                        If Convert.ToString(Rows.Item(CurrentCell.RowIndex).Cells(i).Value) <> "" Then
                                             boolValue = True
                                             Exit For
                                         End If
@@ -343,8 +343,8 @@ Public Class DataGridViewEx
                             End Select
                         End If
                     Next i
-                    '最終行にデータがない場合、行を削除
-                    If Not boolValue Then
+                    '最終行にデータがない場合、行を削除（未確定の新規行は削除できないため除く）
+                    If Not boolValue And Not CurrentRow.IsNewRow Then
                         ' CurrentRow is the last row here, as checked above.
                         Rows.Remove(CurrentRow)
                     End If

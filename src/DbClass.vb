@@ -129,7 +129,10 @@ Public Class DbClass
 
     End Sub
 
-    Public Function GetDataTable(ByVal strSql As String) As DataTable
+    ''' <summary>
+    ''' Each value of arrParameter fills the next ? of strSql, in order.
+    ''' </summary>
+    Public Function GetDataTable(ByVal strSql As String, ByVal ParamArray arrParameter() As Object) As DataTable
 
         Dim objDa As New OleDbDataAdapter()
         Dim objDt As New DataTable()
@@ -138,6 +141,10 @@ Public Class DbClass
             'トランザクションオブジェクトをセットしてSQL発行
             If Not IsNothing(objTrans) Then objCmd.Transaction = objTrans
             objCmd.CommandText = strSql
+            objCmd.Parameters.Clear()
+            For Each objParameter As Object In arrParameter
+                objCmd.Parameters.AddWithValue("?", objParameter)
+            Next
             'データセットオブジェクトにセット
             objDa.SelectCommand = objCmd
             ' Fill leaves the already-open connection open.
@@ -213,11 +220,12 @@ Public Class DbClass
     End Sub
 
     ''' <summary>
-    ''' Needs a prior BeginTran. objTrans is Nothing until then.
+    ''' Needs a prior BeginTran. objTrans is Nothing until then, and again after the commit.
     ''' </summary>
     Public Sub CommitTran()
         Try
             objTrans.Commit()
+            objTrans = Nothing
         Catch ex As OleDbException
             Throw New Exception(ex.Message)
         End Try
@@ -226,6 +234,7 @@ Public Class DbClass
     Public Sub RollBackTran()
         Try
             objTrans.Rollback()
+            objTrans = Nothing
         Catch ex As OleDbException
             Throw New Exception(ex.Message)
         End Try

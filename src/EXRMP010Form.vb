@@ -82,6 +82,9 @@ Public Class EXRMP010Form
 
             Me.Cursor = Cursors.Default
 
+            'オプション設定がキャンセルされ画面を閉じた場合、以降の処理は行わない
+            If IsDisposed Then Exit Sub
+
         End If
 
         'ライセンスが認証されていない場合、試用期間のチェック

@@ -67,7 +67,7 @@ Partial Public Class EXRMT010Form
                 End If
 
                 ' Sort numbers must lie between 1 and 999.
-                If CInt(rowDetail.Cells(colSub1SortNo.Name).Value) < 1 Or CInt(rowDetail.Cells(colSub1SortNo.Name).Value) > 999 Then
+                If CDbl(rowDetail.Cells(colSub1SortNo.Name).Value) < 1 Or CDbl(rowDetail.Cells(colSub1SortNo.Name).Value) > 999 Then
                     MsgBox("ソートNoは1～999の範囲で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                     grdSub1Table.CurrentCell = grdSub1Table(colSub1SortNo.Name, intCnt)
                     grdSub1Table.Focus()
@@ -493,7 +493,7 @@ Partial Public Class EXRMT010Form
                     Return False
                 End If
 
-                If CInt(rowDetail.Cells(colSub2SortNo.Name).Value) < 1 Or CInt(rowDetail.Cells(colSub2SortNo.Name).Value) > 999 Then
+                If CDbl(rowDetail.Cells(colSub2SortNo.Name).Value) < 1 Or CDbl(rowDetail.Cells(colSub2SortNo.Name).Value) > 999 Then
                     MsgBox("ソートNoは1～999の範囲で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                     grdSub2Table.CurrentCell = grdSub2Table(colSub2SortNo.Name, intCnt)
                     grdSub2Table.Focus()

@@ -195,10 +195,9 @@ Partial Public Class EXRMT010Form
             ' Line endings are reduced to LF before splitting, so no piece keeps a trailing CR.
             strSet = Replace(strSet, vbCrLf, vbLf)
             Dim Sql() As String = strSet.ToString.Split(CChar(vbLf))
-            ' SqlCount is the piece count minus one, which counts the empty piece after a final
-            ' line break as not a statement. For example, "A" & vbLf & "B" & vbLf gives 3 pieces
-            ' and SqlCount 2.
-            value(row, 0) = "SqlCount=" : value(row, 1) = Sql.Length - 1 : row = row + 1
+            ' SqlCount is the number of non-empty pieces, the Sql rows written below. For example,
+            ' "A" & vbLf & "B" & vbLf gives 3 pieces and SqlCount 2.
+            value(row, 0) = "SqlCount=" : value(row, 1) = Sql.Count(Function(s) s <> "") : row = row + 1
 
             Dim SqlCoun As Integer = 0
             For Each _Sql As String In Sql

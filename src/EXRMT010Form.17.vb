@@ -70,7 +70,7 @@ Partial Public Class EXRMT010Form
                 MsgBox("余白明細行は数値で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 txtBlankRow.Focus()
                 Return False
-            ElseIf CInt(txtBlankRow.Text) < 1 Or CInt(txtBlankRow.Text) > 999 Then
+            ElseIf CDbl(txtBlankRow.Text) < 1 Or CDbl(txtBlankRow.Text) > 999 Then
                 MsgBox("余白明細行は1～999の範囲で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 txtBlankRow.Focus()
                 Return False
@@ -117,7 +117,7 @@ Partial Public Class EXRMT010Form
                 MsgBox("ページ明細行は数値で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 txtPageRow.Focus()
                 Return False
-            ElseIf CInt(txtPageRow.Text) < 1 Or CInt(txtPageRow.Text) > 999 Then
+            ElseIf CDbl(txtPageRow.Text) < 1 Or CDbl(txtPageRow.Text) > 999 Then
                 MsgBox("ページ明細行は1～999の範囲で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 txtPageRow.Focus()
                 Return False

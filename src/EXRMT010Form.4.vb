@@ -21,10 +21,10 @@ Partial Public Class EXRMT010Form
                 If e.Value <> "" Then
                     If IsNumeric(e.Value) Then
                         'フォーマットを変形
-                        e.Value = Format(CInt(e.Value), colMainSortNo.DefaultCellStyle.Format)
+                        e.Value = Format(Math.Round(CDbl(e.Value)), colMainSortNo.DefaultCellStyle.Format)
                         If e.Value <> "" Then
                             '１～999以外は無効値
-                            If CInt(e.Value) < 1 Or CInt(e.Value) > 999 Then
+                            If CDbl(e.Value) < 1 Or CDbl(e.Value) > 999 Then
                                 e.Value = ""
                             End If
                         End If
@@ -50,10 +50,10 @@ Partial Public Class EXRMT010Form
                         'IN句
 
                         If InStr(e.Value, ",") <> 0 Then
-                            ' Empty items are dropped and each item is quoted only at a missing
-                            ' end, so "a,,'b" becomes "'a','b'". Items are not trimmed one by one:
-                            ' "a, b" becomes "'a',' b'".
-                            Dim tmpValues As String() = e.Value.ToString.Split(CChar(","))
+                            ' Each item is trimmed, empty items are dropped and each item is quoted
+                            ' only at a missing end, so "a,,'b" becomes "'a','b'" and "a, b" becomes
+                            ' "'a','b'".
+                            Dim tmpValues As String() = e.Value.ToString.Split(CChar(",")).Select(Function(s) Trim(s)).ToArray()
                             Dim tmpBuffer As String = ""
                             For Each tmpValue As String In tmpValues
                                 If tmpValue <> "" Then
@@ -412,10 +412,10 @@ Partial Public Class EXRMT010Form
                 If e.Value <> "" Then
                     If IsNumeric(e.Value) Then
                         'フォーマットを変形
-                        e.Value = Format(CInt(e.Value), colSub1SortNo.DefaultCellStyle.Format)
+                        e.Value = Format(Math.Round(CDbl(e.Value)), colSub1SortNo.DefaultCellStyle.Format)
                         If e.Value <> "" Then
                             '１～999以外は無効値
-                            If CInt(e.Value) < 1 Or CInt(e.Value) > 999 Then
+                            If CDbl(e.Value) < 1 Or CDbl(e.Value) > 999 Then
                                 e.Value = ""
                             End If
                         End If
@@ -437,7 +437,7 @@ Partial Public Class EXRMT010Form
                         'IN句
 
                         If InStr(e.Value, ",") <> 0 Then
-                            Dim tmpValues As String() = e.Value.ToString.Split(CChar(","))
+                            Dim tmpValues As String() = e.Value.ToString.Split(CChar(",")).Select(Function(s) Trim(s)).ToArray()
                             Dim tmpBuffer As String = ""
                             For Each tmpValue As String In tmpValues
                                 If tmpValue <> "" Then

@@ -275,15 +275,15 @@ Partial Public Class EXRMT010Form
                 ' 先行処理
                 If e.Value <> "" Then    ' スペースは処理しない
                     If IsNumeric(e.Value) = True Then
-                        ' Both columns use the SortNo column's format. CInt rounds half to even,
+                        ' Both columns use the SortNo column's format. Math.Round rounds half to even,
                         ' so "2.5" becomes 2 and "3.5" becomes 4.
-                        e.Value = Format(CInt(e.Value), colSub2SortNo.DefaultCellStyle.Format)
-                        ' This guard keeps CInt from being called on an empty formatted result.
+                        e.Value = Format(Math.Round(CDbl(e.Value)), colSub2SortNo.DefaultCellStyle.Format)
+                        ' This guard keeps CDbl from being called on an empty formatted result.
                         If e.Value <> "" Then
                             ' Values outside 1 to 999, and non-numeric input, are blanked rather
                             ' than rejected, so the user can leave the cell.
-                            If CInt(e.Value) < 1 Or _
-                                CInt(e.Value) > 999 Then
+                            If CDbl(e.Value) < 1 Or _
+                                CDbl(e.Value) > 999 Then
                                 e.Value = ""
                             End If
                         End If
@@ -936,11 +936,11 @@ Partial Public Class EXRMT010Form
     Private Sub txtReportStartRow_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReportStartRow.Leave
 
         If IsNumeric(txtReportStartRow.Text) = True Then
-            txtReportStartRow.Text = Format(CInt(txtReportStartRow.Text), "0")
+            txtReportStartRow.Text = Format(Math.Round(CDbl(txtReportStartRow.Text)), "0")
             ' The valid range is 1 to Rows.Count - 1, so a grid of 21 rows allows 1 to 20. With no
             ' rows every value is cleared. Format with "0" normalizes text such as " 007" to 7.
-            If CInt(txtReportStartRow.Text) < 1 Or _
-                CInt(txtReportStartRow.Text) > grdReportExcel.Rows.Count - 1 Then
+            If CDbl(txtReportStartRow.Text) < 1 Or _
+                CDbl(txtReportStartRow.Text) > grdReportExcel.Rows.Count - 1 Then
                 txtReportStartRow.Text = ""
             End If
         Else

@@ -20,12 +20,12 @@ Partial Public Class EXRMT010Form
 
         '終了値が正の整数かチェック
         If IsNumeric(txtReportEndRow.Text) Then
-            ' CInt rounds a decimal entry before it is written back, so "3.6" becomes "4".
-            txtReportEndRow.Text = Format(CInt(txtReportEndRow.Text), "0")
+            ' Math.Round rounds a decimal entry before it is written back, so "3.6" becomes "4".
+            txtReportEndRow.Text = Format(Math.Round(CDbl(txtReportEndRow.Text)), "0")
 
             '終了値が行数を超えていないかチェック
-            If CInt(txtReportEndRow.Text) < 1 _
-            Or CInt(txtReportEndRow.Text) > grdReportExcel.Rows.Count - 1 _
+            If CDbl(txtReportEndRow.Text) < 1 _
+            Or CDbl(txtReportEndRow.Text) > grdReportExcel.Rows.Count - 1 _
             Then
                 ' The valid end row runs from 1 to Rows.Count - 1. Row 0 is never accepted, which
                 ' matches the double-click and selection handlers, and anything outside the range

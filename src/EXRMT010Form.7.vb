@@ -277,6 +277,8 @@ Partial Public Class EXRMT010Form
                     strSQL = strSQL & "   LEFT JOIN sys.extended_properties"
                     strSQL = strSQL & "        ON   sys.columns.OBJECT_ID = sys.extended_properties.MAJOR_ID"
                     strSQL = strSQL & "        AND  sys.columns.COLUMN_ID = sys.extended_properties.MINOR_ID"
+                    strSQL = strSQL & "        AND  sys.extended_properties.CLASS = 1"
+                    strSQL = strSQL & "        AND  sys.extended_properties.NAME = 'MS_Description'"
                     ' 'U' covers user tables and 'V' covers views. Both kinds of object can be
                     ' listed.
                     strSQL = strSQL & " WHERE (sys.objects.TYPE = 'U'"
@@ -305,6 +307,8 @@ Partial Public Class EXRMT010Form
                     strSQL = strSQL & "   LEFT JOIN sysproperties"
                     strSQL = strSQL & "        ON   syscolumns.ID = sysproperties.ID"
                     strSQL = strSQL & "        AND  syscolumns.COLID = sysproperties.SMALLID"
+                    strSQL = strSQL & "        AND  sysproperties.TYPE = 4"
+                    strSQL = strSQL & "        AND  sysproperties.NAME = 'MS_Description'"
                     strSQL = strSQL & " WHERE (sysobjects.TYPE = 'U'"
                     strSQL = strSQL & " OR     sysobjects.TYPE = 'V')"
                     strSQL = strSQL & " AND    sysobjects.NAME = '" & strTableName & "'"

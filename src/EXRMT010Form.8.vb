@@ -161,7 +161,7 @@ Partial Class EXRMT010Form
 						' Double quotes have already been turned into single quotes and the value
 						' trimmed, so the quote tests below see the rewritten value.
 						If InStr(row.Cells(srtJokenValueColumn).Value, ",") <> 0 Then
-							strArrayJoken = row.Cells(srtJokenValueColumn).Value.ToString.Split(CChar(","))
+							strArrayJoken = row.Cells(srtJokenValueColumn).Value.ToString.Split(CChar(",")).Select(Function(s) Trim(s)).ToArray()
 							strJoken = ""
 							'カンマ区切りの値の場合
 							For Each strBefJoken In strArrayJoken

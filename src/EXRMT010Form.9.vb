@@ -210,7 +210,7 @@ Partial Public Class EXRMT010Form
                         grdMainTable.Focus()
                         Return False
                     End If
-                    If CInt(.Cells(colMainSortNo.Name).Value) < 1 Or CInt(.Cells(colMainSortNo.Name).Value) > 999 Then
+                    If CDbl(.Cells(colMainSortNo.Name).Value) < 1 Or CDbl(.Cells(colMainSortNo.Name).Value) > 999 Then
                         tabTableInfo.SelectedTab = tabMain
                         MsgBox("ソートNoは1～999の範囲で入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                         grdMainTable.CurrentCell = grdMainTable(colMainSortNo.Name, intRow)

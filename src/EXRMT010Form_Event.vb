@@ -535,14 +535,14 @@ Partial Public Class EXRMT010Form
 	'*  履　歴       :  YYYY/MM/DD  XXXXXXXXXXXXXX  XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX
 	'********************************************************************************
 	Private Sub txtBlankRow_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBlankRow.Leave
-		' IsNumeric accepts decimals and grouped digits, and CInt rounds to the nearest even
+		' IsNumeric accepts decimals and grouped digits, and Math.Round rounds to the nearest even
 		' integer. So "2.5" becomes "2", "3.5" becomes "4", and "1,000" becomes 1000, which is
 		' then cleared as out of range.
 		If VB.IsNumeric(txtBlankRow.Text) = True Then
-			txtBlankRow.Text = VB.Strings.Format(CInt(txtBlankRow.Text), "0")
+			txtBlankRow.Text = VB.Strings.Format(Math.Round(CDbl(txtBlankRow.Text)), "0")
 			' Only whole numbers from 0 to 999 survive. For example "-1" and "1000" both leave the
 			' box empty, and an empty box is what any non-numeric entry also leaves.
-			If (CInt(txtBlankRow.Text) < 0 Or CInt(txtBlankRow.Text) > 999) Then
+			If (CDbl(txtBlankRow.Text) < 0 Or CDbl(txtBlankRow.Text) > 999) Then
 				txtBlankRow.Text = ""
 			End If
 		Else
@@ -591,8 +591,8 @@ Partial Public Class EXRMT010Form
 		' The same rules as the blank row box apply: rounded to a whole number, kept only from 0
 		' to 999, otherwise cleared.
 		If VB.IsNumeric(txtPageRow.Text) = True Then
-			txtPageRow.Text = VB.Strings.Format(CInt(txtPageRow.Text), "0")
-			If (CInt(txtPageRow.Text) < 0 Or CInt(txtPageRow.Text) > 999) Then
+			txtPageRow.Text = VB.Strings.Format(Math.Round(CDbl(txtPageRow.Text)), "0")
+			If (CDbl(txtPageRow.Text) < 0 Or CDbl(txtPageRow.Text) > 999) Then
 				txtPageRow.Text = ""
 			End If
 		Else

@@ -145,7 +145,7 @@ Public Class EXRMT022Form
         encSJIS_LANG = System.Text.Encoding.GetEncoding("Shift_JIS")
 
         '必須入力ﾁｪｯｸ()
-        If (txtWord.TextLength = 0) Or (Trim(txtWord.Text) = "") Then
+        If (txtWord.TextLength = 0) Or (txtWord.Text.Trim() = "") Then
             MsgBox("定型文が未入力です。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
 
             txtWord.Focus()

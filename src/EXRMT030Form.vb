@@ -272,7 +272,7 @@ Public Class EXRMT030Form
                 MsgBox("テンプレート保存先フォルダと同一フォルダは指定できません。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 cmdOutputPathHelp.Focus()
                 Return False
-            ElseIf InStr(lblOutputPath.Text, lblTemplatePath.Text) <> 0 Then
+            ElseIf InStr(lblOutputPath.Text & IO.Path.DirectorySeparatorChar, lblTemplatePath.Text & IO.Path.DirectorySeparatorChar) <> 0 Then
                 MsgBox("テンプレート保存先フォルダ内に帳票出力先フォルダは指定できません。", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
                 cmdOutputPathHelp.Focus()
                 Return False

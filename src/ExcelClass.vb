@@ -18,6 +18,7 @@ Public Class ExcelClass
     Public objBooks As Object       'ブックコレクションオブジェクト
     Public objSheets As Object      'シートコレクションオブジェクト
     Public objSheet As Object       'シートオブジェクト
+    Private intProcessId As Integer 'ExcelStartで起動したExcelのプロセスID
 
 
     ''' <summary>指定したタイトルを持つウィンドウをアクティブにする</summary>
@@ -42,19 +43,28 @@ Public Class ExcelClass
     ''' <summary>Excel起動</summary>
     Public Sub ExcelStart(ByVal strPath As String, Optional ByVal bolVisible As Boolean = False)
         Dim i As Integer            'カウンタ
+        Dim arrProcessId() As Integer = System.Diagnostics.Process.GetProcessesByName("Excel").Select(Function(p) p.Id).ToArray()
         objApp = CreateObject("Excel.Application")
+        '起動前になかったExcelのプロセスを、このクラスが起動したものとする
+        intProcessId = System.Diagnostics.Process.GetProcessesByName("Excel").Select(Function(p) p.Id).Except(arrProcessId).FirstOrDefault()
         objBooks = objApp.Workbooks
         ' Workbooks.Add with a path creates a new, unsaved workbook based on the template, so the
-        ' template file itself is not written.
-        objBook = objBooks.Add(strPath)
+        ' template file itself is not written. If it fails, Excel is quit before the error goes on.
+        Try
+            objBook = objBooks.Add(strPath)
+        Catch ex As Exception
+            ReleaseComObject(objBooks)
+            objApp.Quit()
+            ReleaseComObject(objApp)
+            Throw
+        End Try
         objSheets = objBook.Worksheets
-        ' objSheet is not set if every sheet is hidden. SaveAs, PrintPreview and PrintOut in
+        ' objSheet is left Nothing if every sheet is hidden. SaveAs, PrintPreview and PrintOut in
         ' ExcelEnd all go through objSheet.
         For i = 1 To objSheets.Count                'シート数に基づき
-            If objSheets(i).Visible = True Then
-                objSheet = objSheets(i)             '表示されている最初のシートを規定値とする
-                Exit For
-            End If
+            objSheet = objSheets(i)
+            If objSheet.Visible = True Then Exit For '表示されている最初のシートを規定値とする
+            ReleaseComObject(objSheet)
         Next
         objApp.Visible = bolVisible
     End Sub
@@ -67,10 +77,16 @@ Public Class ExcelClass
     Public Sub ExcelEnd(ByVal strSavePath As String, ByVal strFileName As String, Optional ByVal bolFileOpen As Boolean = False, Optional ByVal bolPreview As Boolean = False, Optional ByVal bolPrint As Boolean = False)
         ' A blank or all-space path skips saving; this is the preview-only case. Alerts are off so
         ' an existing file is overwritten without a prompt. For example, "C:\Out" and "a.xlsx"
-        ' save to "C:\Out\a.xlsx".
+        ' save to "C:\Out\a.xlsx". If saving fails, Excel is closed before the error goes on.
         If Trim(strSavePath) <> "" Then
             objApp.DisplayAlerts = False
-            objSheet.SaveAs(strSavePath & "\" & strFileName)
+            Try
+                objSheet.SaveAs(strSavePath & "\" & strFileName)
+            Catch ex As Exception
+                objApp.DisplayAlerts = True
+                ExcelEnd("", "", False, False, False)
+                Throw
+            End Try
             objApp.DisplayAlerts = True
         End If
 
@@ -112,8 +128,8 @@ Public Class ExcelClass
                 Dim p As System.Diagnostics.Process
                 'コレクションに含まれるプロセスをすべて取得する
                 For Each p In System.Diagnostics.Process.GetProcessesByName("Excel")
-                    'ウィンドウがないか調べる
-                    If Trim(p.MainWindowTitle) = "" Then
+                    'このクラスが起動したExcelで、ウィンドウがないか調べる
+                    If p.Id = intProcessId And Trim(p.MainWindowTitle) = "" Then
                         'Windowがない場合は終了させる
                         p.Kill()
                         System.Threading.Thread.Sleep(500)
@@ -159,8 +175,8 @@ Public Class ExcelClass
             'コレクションに含まれるプロセスをすべて取得する
             For Each p In System.Diagnostics.Process.GetProcessesByName("Excel")
 
-                'ウィンドウがないか調べる
-                If Trim(p.MainWindowTitle) = "" Then
+                'このクラスが起動したExcelで、ウィンドウがないか調べる
+                If p.Id = intProcessId And Trim(p.MainWindowTitle) = "" Then
                     'Windowがない場合は終了させる
                     p.Kill()
                     System.Threading.Thread.Sleep(500)

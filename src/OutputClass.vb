@@ -1,6 +1,7 @@
 Option Strict Off
 
 Imports System.IO
+Imports System.Text.RegularExpressions
 Public Class OutputClass
     '********************************************************************************
     'プロパティ定義
@@ -128,6 +129,7 @@ Public Class OutputClass
         Dim strName As String
         Dim strNaiyo As String
         Dim strSql As String
+        Dim lstParameter As New List(Of Object)
 
         Dim i As Integer
         Dim j As Integer
@@ -254,6 +256,9 @@ Public Class OutputClass
         End If
 
         clsExcel.ExcelStart(strTemplatePath, False)
+
+        'データ取得までに失敗した場合は、Excelとデータベースを閉じてから戻る
+        Try
 
         bolExists = False
         For intCount = 1 To clsExcel.objSheets.Count
@@ -472,7 +477,12 @@ Public Class OutputClass
                                     If strJokenNaiyo(j) <> "" Then
                                         '空白以外であれば
 
-                                        strSql = strSql & Replace(CStr(objExcelArray(i, 2)), strJokenName(j), strJokenNaiyo(j)) & vbNewLine
+                                        'クォートで囲まれた条件値はパラメータで渡し、それ以外（入力チェック済の数値・日付等）は置き換える
+                                        strSql = strSql & Replace(Regex.Replace(CStr(objExcelArray(i, 2)), "N?'([^']*)" & Regex.Escape(strJokenName(j)) & "([^']*)'",
+                                                                                Function(m As Match)
+                                                                                    lstParameter.Add(m.Groups(1).Value & strJokenNaiyo(j) & m.Groups(2).Value)
+                                                                                    Return "?"
+                                                                                End Function), strJokenName(j), strJokenNaiyo(j)) & vbNewLine
 
 
                                     Else
@@ -679,9 +689,16 @@ Public Class OutputClass
         intColumnCount = objExcelSheet.UsedRange.Columns(objExcelSheet.UsedRange.Columns.Count).Column
         ReDim arrData(intRowCount, intColumnCount)
 
+        Catch ex As Exception
+            DatabaseClose()
+            clsExcel.ExcelEnd("", "", False, False, False)
+            strErrorMessage = "帳票出力に失敗しました。帳票設定を確認してください。"
+            Return False
+        End Try
+
         '出力するデータを取得
         Try
-            objTable = clsDb.GetDataTable(strSql)
+            objTable = clsDb.GetDataTable(strSql, lstParameter.ToArray())
         Catch ex As Exception
             DatabaseClose()
             clsExcel.ExcelEnd("", "", False, False, False)
@@ -1756,13 +1773,14 @@ Public Class OutputClass
         intMoveCount = intPageDTCount - intPageRow
 
         If intMoveCount <> 0 Then
-            intRowCount = intRow - intMoveCount
-            Do While intRowCount < intRow
+            'ページを超えた行の値を、挿入するページヘッダーの行数だけ下へ（下の行から）移す
+            intRowCount = intRow - 1
+            Do While intRowCount >= intRow - intMoveCount
                 For j = 0 To UBound(arrData, 2)
-                    arrData(intRowCount + intMoveCount, j) = arrData(intRowCount, j)
+                    arrData(intRowCount + (intPHEndRow - intPHStartRow + 1), j) = arrData(intRowCount, j)
                     arrData(intRowCount, j) = Nothing
                 Next
-                intRowCount = intRowCount + 1
+                intRowCount = intRowCount - 1
             Loop
             intRow = intRow - intMoveCount
         End If

@@ -227,7 +227,7 @@ Namespace Global.System.Data.OleDb
             Execute(objCn, "CREATE TABLE sys.objects (OBJECT_ID INTEGER, NAME TEXT, TYPE TEXT)")
             Execute(objCn, "CREATE TABLE sys.columns (OBJECT_ID INTEGER, COLUMN_ID INTEGER, NAME TEXT, SYSTEM_TYPE_ID INTEGER, USER_TYPE_ID INTEGER, MAX_LENGTH INTEGER, PRECISION INTEGER, SCALE INTEGER)")
             Execute(objCn, "CREATE TABLE sys.types (SYSTEM_TYPE_ID INTEGER, USER_TYPE_ID INTEGER, NAME TEXT)")
-            Execute(objCn, "CREATE TABLE sys.extended_properties (MAJOR_ID INTEGER, MINOR_ID INTEGER, VALUE TEXT)")
+            Execute(objCn, "CREATE TABLE sys.extended_properties (CLASS INTEGER, MAJOR_ID INTEGER, MINOR_ID INTEGER, NAME TEXT, VALUE TEXT)")
             For Each objTable As DataRow In UserObjects(objCn).Rows
                 intObjectId += 1
                 Execute(objCn, "INSERT INTO sys.objects VALUES (@p0, @p1, @p2)", intObjectId, objTable(0), If(CStr(objTable(1)) = "view", "V", "U"))
@@ -323,6 +323,7 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly objConnection As OleDbConnection
         Public Property CommandText As String
         Public Property Transaction As OleDbTransaction
+        Public ReadOnly Property Parameters As New OleDbParameterCollection()
 
         Friend Sub New(ByVal objCn As OleDbConnection)
             objConnection = objCn
@@ -331,6 +332,9 @@ Namespace Global.System.Data.OleDb
         Friend Function CreateSqlite() As SqliteCommand
             Dim objCmd As New SqliteCommand(SqlDialect.Rewrite(CommandText, objConnection.strKind), objConnection.objSqlite)
             If Transaction IsNot Nothing Then objCmd.Transaction = Transaction.objSqlite
+            For Each objValue As Object In Parameters
+                objCmd.Parameters.Add(New SqliteParameter() With {.Value = objValue})
+            Next
             Return objCmd
         End Function
 
@@ -349,6 +353,14 @@ Namespace Global.System.Data.OleDb
                 Throw New OleDbException(ex.Message)
             End Try
         End Function
+    End Class
+
+    ' The values of the command's ? markers, in order.
+    Public Class OleDbParameterCollection
+        Inherits List(Of Object)
+        Public Sub AddWithValue(ByVal parameterName As String, ByVal value As Object)
+            Add(value)
+        End Sub
     End Class
 
     ' Rows with .NET types taken from each column's declared type (never from the first row's value).
@@ -502,8 +514,8 @@ Namespace Global.System.Data.OleDb
                 Case "ORACLE"
                     If strSql.Contains("(+)") Then strSql = OuterJoin(strSql)
                 Case "SQLSERVER"
-                    'a date written as text ('yyyy/MM/dd', with or without a time) compared with a column
-                    strSql = Regex.Replace(strSql, "([\w.\[\]]+)\s*(<>|<=|>=|=|<|>)\s*('\d{4}/\d{1,2}/\d{1,2}(?: \d{1,2}:\d{2}(?::\d{2})?)?')", "$1 $2 SQLSERVER_DATE($1, $3)")
+                    'a date written as text ('yyyy/MM/dd', with or without a time) or given as a parameter, compared with a column
+                    strSql = Regex.Replace(strSql, "([\w.\[\]]+)\s*(<>|<=|>=|=|<|>)\s*('\d{4}/\d{1,2}/\d{1,2}(?: \d{1,2}:\d{2}(?::\d{2})?)?'|\?)", "$1 $2 SQLSERVER_DATE($1, $3)")
             End Select
             Return strSql
         End Function

@@ -69,6 +69,20 @@ Public Class DataSourceTests
         End Try
     End Sub
 
+    ' A text condition given as a list with a space after each comma (as a saved template gives
+    ' it back, unquoted) keeps the orders of each customer listed.
+    <Fact>
+    Public Sub TextConditionList_ItemsAreTrimmed()
+        Dim frmDesigner As EXRMT010Form = ConnectTo(SourceKind.Access)
+        Try
+            SetMainTable(frmDesigner, "ORDERS", {"ORDER_NO"}, "CUST_CD", "=", "C1, C2")
+            Assert.Equal({"1", "2", "3"}, Preview(frmDesigner))
+            Assert.Equal("'C1','C2'", GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainJokenValue1").Value)
+        Finally
+            CloseDesigner(frmDesigner)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MissingDatabase_IsRefused()
         Dim frmDesigner As EXRMT010Form = OpenDesigner()

@@ -37,6 +37,10 @@ Public Class GridTests
             With frmDesigner.grdMainTable
                 .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainJokenValue1")
                 .BeginEdit(True)
+                .EditingControl.Text = "C1, C2"
+                .EndEdit()
+                Assert.Equal("'C1','C2'", .CurrentCell.Value)
+                .BeginEdit(True)
                 .EditingControl.Text = "C1"
                 .EndEdit()
                 Assert.Equal("'C1'", .CurrentCell.Value)
@@ -114,6 +118,26 @@ Public Class GridTests
         Finally
             WithDialogs(Sub(f) If IsMessageBox(f) Then Press(f, DialogResult.No), Sub() CallPrivate(frmDesigner, "FormClose"))
         End Try
+    End Sub
+
+    ' Esc on the last row of a grid that adds rows: the new-row placeholder stays, and a last row
+    ' holding a number is data, so it stays too.
+    <Fact>
+    Public Sub EscOnTheLastRow_KeepsTheNewRowAndARowHoldingANumber()
+        Using frmGrid As New Form()
+            Dim grdList As New DataGridViewEx()
+            grdList.Columns.Add("colValue", "")
+            frmGrid.Controls.Add(grdList)
+            frmGrid.Show()
+            grdList.Rows.Add(New Object() {5})
+            grdList.CurrentCell = grdList(0, 1)
+            SendMessage(grdList, WM_KEYDOWN, VK_ESCAPE, Drawing.Point.Empty)
+            Assert.Equal(2, grdList.RowCount)
+            grdList.CurrentCell = grdList(0, 0)
+            grdList.AllowUserToAddRows = False
+            SendMessage(grdList, WM_KEYDOWN, VK_ESCAPE, Drawing.Point.Empty)
+            Assert.Equal(1, grdList.RowCount)
+        End Using
     End Sub
 
 End Class

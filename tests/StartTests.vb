@@ -17,6 +17,24 @@ Public Class StartTests
         Assert.True(MainForm().mnuSetting.Enabled)
     End Sub
 
+    ' オプション cancelled on a first start: the main window closes, with no error about the
+    ' template folder.
+    <Fact>
+    Public Sub FirstStart_OptionsCancelled_ClosesTheWindow()
+        MainForm()
+        Dim bytIni As Byte() = File.ReadAllBytes(IniFile)
+        File.Delete(IniFile)
+        Dim frmMain As New EXRMP010Form()
+        Try
+            Assert.Empty(WithDialogs(Sub(f)
+                                         If TypeOf f Is EXRMT030Form Then CType(f, EXRMT030Form).cmdCancel.PerformClick()
+                                     End Sub, Sub() frmMain.Show()))
+            Assert.True(frmMain.IsDisposed)
+        Finally
+            File.WriteAllBytes(IniFile, bytIni)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TrialStartedFifteenDaysAgo_HasExpired()
         MainForm()

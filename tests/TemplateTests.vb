@@ -6,7 +6,7 @@ Imports NPOI.XSSF.UserModel
 ' Excel保存), then chosen in the main window and output as a report with the Access data.
 Public Class TemplateTests
 
-    Private Shared ReadOnly dicTemplate As New Dictionary(Of SourceKind, String)
+    Private Shared ReadOnly dicTemplate As New Dictionary(Of String, String)
 
     ' The layout as a user would type it: title, headings, a group header per customer,
     ' a detail row per order, the customer's total, and an input item in the footer.
@@ -54,31 +54,42 @@ Public Class TemplateTests
                                  End Sub, Sub() CallPrivate(frmDesigner, "ReportRowSetup")))
     End Sub
 
-    ' 帳票設定 from the start: open the layout, connect, choose the fields, mark the rows, save.
-    Public Shared Function DesignedTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access) As String
-        If dicTemplate.ContainsKey(intKind) Then Return dicTemplate(intKind)
-        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, If(intKind = SourceKind.Access, "売上一覧.xlsx", "売上一覧" & intKind & ".xlsx")))
+    ' 帳票設定 from the start: open the layout, connect, choose the fields (grouped by customer, a
+    ' new page each, in order), mark the rows (markRows), save.
+    Private Shared Sub Design(ByVal strFile As String, ByVal intKind As SourceKind, ByVal markRows As Action(Of EXRMT010Form),
+                              Optional ByVal strJokenColumn As String = "", Optional ByVal strMark As String = "", Optional ByVal strValue As String = "")
         Dim frmDesigner As EXRMT010Form = OpenDesigner(strFile)
         Try
             Connect(frmDesigner, intKind, MakeSource(intKind))
-            SetMainTable(frmDesigner, "ORDERS", {"CUST_CD", "ORDER_NO", "AMOUNT"}, "ORDER_DATE", ">=", "[※開始日]")
+            SetMainTable(frmDesigner, "ORDERS", {"CUST_CD", "ORDER_NO", "AMOUNT"}, strJokenColumn, strMark, strValue)
             GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainSortNo").Value = "1"
             GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo").Value = "2"
             frmDesigner.tabTableInfo.SelectedTab = frmDesigner.tabReport
             frmDesigner.cboReportGroupName1.Text = "ORDERS.CUST_CD"
             frmDesigner.chkReportPageKey1.Checked = True
-            SetRows(frmDesigner, 1, 2, "[RH]")
-            SetRows(frmDesigner, 3, 3, "[GH1]")
-            SetRows(frmDesigner, 4, 4, "[DT]")
-            SetRows(frmDesigner, 5, 5, "[GF1]")
-            SetRows(frmDesigner, 6, 6, "[RF]")
+            markRows(frmDesigner)
             Dim lstMessage As List(Of String) = WithDialogs(Sub(f)
                                                             End Sub, Sub() CallPrivate(frmDesigner, "ReportExcelSave"))
             Assert.True(CBool(Field(frmDesigner, "bolSaveFlg")), String.Join(" / ", lstMessage))
         Finally
             CloseDesigner(frmDesigner)
         End Try
-        dicTemplate(intKind) = strFile
+    End Sub
+
+    ' The sales list, its condition a parameter: by default 開始日, the first order date.
+    Public Shared Function DesignedTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access, Optional ByVal strJokenColumn As String = "ORDER_DATE",
+                                            Optional ByVal strMark As String = ">=", Optional ByVal strValue As String = "[※開始日]") As String
+        Dim strKey As String = If(intKind = SourceKind.Access, "", CStr(intKind)) & If(strJokenColumn = "ORDER_DATE", "", "_" & strJokenColumn)
+        If dicTemplate.ContainsKey(strKey) Then Return dicTemplate(strKey)
+        Dim strFile As String = MakeLayout(Path.Combine(TemplateFolder, "売上一覧" & strKey & ".xlsx"))
+        Design(strFile, intKind, Sub(f)
+                                     SetRows(f, 1, 2, "[RH]")
+                                     SetRows(f, 3, 3, "[GH1]")
+                                     SetRows(f, 4, 4, "[DT]")
+                                     SetRows(f, 5, 5, "[GF1]")
+                                     SetRows(f, 6, 6, "[RF]")
+                                 End Sub, strJokenColumn, strMark, strValue)
+        dicTemplate(strKey) = strFile
         Return strFile
     End Function
 
@@ -145,8 +156,8 @@ Public Class TemplateTests
     End Sub
 
     ' The main window: choose the template in the tree; its conditions and input items are listed.
-    Friend Shared Function SelectTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access) As EXRMP010Form
-        Dim strFile As String = DesignedTemplate(intKind)
+    Friend Shared Function SelectTemplate(Optional ByVal intKind As SourceKind = SourceKind.Access, Optional ByVal strFile As String = Nothing) As EXRMP010Form
+        If strFile Is Nothing Then strFile = DesignedTemplate(intKind)
         Dim frmMain As EXRMP010Form = MainForm()
         CallPrivate(frmMain, "TemplateListSet", True)
         frmMain.trvTemplateList.SelectedNode = frmMain.trvTemplateList.Nodes.Find(strFile, True)(0)
@@ -188,6 +199,58 @@ Public Class TemplateTests
         ' A new page for each customer after the first (改頁 of group item 1).
         Assert.Equal({4, 7}, objSheet.RowBreaks)
         Assert.Contains(Path.GetFileName(strReport), frmMain.grdOutputList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+    Private Shared Function ReportLines(ByVal strTemplate As String, ByVal intColumns As Integer) As List(Of String)
+        Dim objSheet As ISheet = OpenBook(Path.Combine(OutputFolder, Environ("COMPUTERNAME"), Path.GetFileName(strTemplate))).GetSheetAt(0)
+        Dim lstLine As New List(Of String)
+        For r As Integer = 1 To objSheet.LastRowNum + 1
+            lstLine.Add(String.Join("|", Enumerable.Range(1, intColumns).Select(Function(c) Text(objSheet, r, c))))
+        Next
+        Return lstLine
+    End Function
+
+    ' A customer code typed as a text parameter goes to the database as a value: C1 gives C1's
+    ' orders, and C1' (a stray quote) finds no orders instead of breaking the query.
+    <Fact>
+    Public Sub Output_TextParameter_IsPassedAsAValue()
+        Dim strTemplate As String = DesignedTemplate(SourceKind.Access, "CUST_CD", "=", "[※得意先]")
+        Dim frmMain As EXRMP010Form = SelectTemplate(strFile:=strTemplate)
+        Dim objRow As DataGridViewRow = GridRow(frmMain.grdList, "colJokenName", "para[※得意先]")
+        objRow.Cells("colNaiyo").Value = "C1"
+        Assert.Empty(WithDialogs(Sub(f)
+                                 End Sub, Sub() CallPrivate(frmMain, "DataOutput")))
+        Assert.Equal({"売上一覧||", "得意先|受注No|金額", "C1||", "|1|1200", "|2|800", "小計|2|2000", "担当||"}, ReportLines(strTemplate, 3))
+        objRow.Cells("colNaiyo").Value = "C1'"
+        Assert.Equal({"該当データが存在しません。"}, WithDialogs(Sub(f)
+                                                             End Sub, Sub() CallPrivate(frmMain, "DataOutput")))
+    End Sub
+
+    ' A 2-row page header, 2 rows a page and a 3-row detail block, a new page for each customer: where
+    ' a block runs past the page, the header goes in before the row that runs over, which keeps its value.
+    <Fact>
+    Public Sub Output_PageHeader_InsertedWhereABlockRunsPastThePage()
+        Dim strFile As String = Path.Combine(TemplateFolder, "明細.xlsx")
+        Dim objBook As New XSSFWorkbook()
+        Dim objSheet As ISheet = objBook.CreateSheet("明細")
+        objSheet.CreateRow(0).CreateCell(0).SetCellValue("明細")
+        objSheet.CreateRow(1).CreateCell(0).SetCellValue("受注")
+        For r As Integer = 2 To 4
+            objSheet.CreateRow(r).CreateCell(1).SetCellValue({"tbl[ORDERS.ORDER_NO]", "tbl[ORDERS.CUST_CD]", "tbl[ORDERS.AMOUNT]"}(r - 2))
+        Next
+        Using objStream As New FileStream(strFile, FileMode.Create)
+            objBook.Write(objStream)
+        End Using
+        Design(strFile, SourceKind.Access, Sub(f)
+                                               SetRows(f, 1, 2, "[PH]")
+                                               SetRows(f, 3, 5, "[DT]")
+                                               f.txtPageRow.Text = "2"
+                                           End Sub)
+        Dim frmMain As EXRMP010Form = SelectTemplate(strFile:=strFile)
+        Assert.Empty(WithDialogs(Sub(f)
+                                 End Sub, Sub() CallPrivate(frmMain, "DataOutput")))
+        Assert.Equal({"明細|", "受注|", "|1", "|C1", "明細|", "受注|", "|1200", "|2", "|C1", "|800",
+                      "明細|", "受注|", "|3", "|C2", "|500", "明細|", "受注|", "|4", "|C9", "|300"}, ReportLines(strFile, 2))
     End Sub
 
     <Fact>
