@@ -498,9 +498,9 @@ Partial Public Class EXRMT010Form
 
                         If .ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                            ' Only .accdb files go through CheckProgramFile. A .mdb file is
-                            ' accepted without it.
-                            If Path.GetExtension(.FileName) = ".accdb" Then
+                            ' Only .accdb files (in any case) go through CheckProgramFile. A .mdb
+                            ' file is accepted without it.
+                            If LCase(Path.GetExtension(.FileName)) = ".accdb" Then
                                 If Not clsCommon.CheckProgramFile(.FileName) Then
                                     MsgBox("Access2007がインストールされていないため、" & vbCrLf & _
                                            "接続することができません。", _
