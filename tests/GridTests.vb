@@ -26,6 +26,13 @@ Public Class GridTests
         End Try
     End Sub
 
+    ' Text typed into the current cell and committed, as the user's edit.
+    Private Sub TypeInto(ByVal grdList As DataGridView, ByVal strText As String)
+        grdList.BeginEdit(True)
+        grdList.EditingControl.Text = strText
+        grdList.EndEdit()
+    End Sub
+
     ' A condition value typed on a text column is quoted, and 昇順 chosen from the list is stored
     ' as its code: the preview keeps customer C1's orders in ascending order.
     <Fact>
@@ -36,22 +43,14 @@ Public Class GridTests
             SetMainTable(frmDesigner, "ORDERS", {"ORDER_NO"}, "CUST_CD", "=", "")
             With frmDesigner.grdMainTable
                 .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "CUST_CD").Cells("colMainJokenValue1")
-                .BeginEdit(True)
-                .EditingControl.Text = "C1, C2"
-                .EndEdit()
+                TypeInto(frmDesigner.grdMainTable, "C1, C2")
                 Assert.Equal("'C1','C2'", .CurrentCell.Value)
-                .BeginEdit(True)
-                .EditingControl.Text = "C1"
-                .EndEdit()
+                TypeInto(frmDesigner.grdMainTable, "C1")
                 Assert.Equal("'C1'", .CurrentCell.Value)
                 .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSortNo")
-                .BeginEdit(True)
-                .EditingControl.Text = "1000"
-                .EndEdit()
+                TypeInto(frmDesigner.grdMainTable, "1000")
                 Assert.Equal("", .CurrentCell.Value)
-                .BeginEdit(True)
-                .EditingControl.Text = "1"
-                .EndEdit()
+                TypeInto(frmDesigner.grdMainTable, "1")
                 .CurrentCell = GridRow(frmDesigner.grdMainTable, "colMainName", "ORDER_NO").Cells("colMainSort")
                 .BeginEdit(True)
                 CType(.EditingControl, ComboBox).SelectedIndex = CType(.EditingControl, ComboBox).FindStringExact("昇順")
