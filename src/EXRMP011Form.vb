@@ -104,8 +104,6 @@ Public Class EXRMP011Form
 
     Private Sub cboGroupName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboGroupName.SelectedIndexChanged
 
-        Dim strWordIniFile As String
-
         Dim intRow As Integer, intIdx As Integer
         Dim strWord As String
 

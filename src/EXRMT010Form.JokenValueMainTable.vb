@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
 

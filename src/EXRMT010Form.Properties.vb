@@ -1,6 +1,4 @@
-Imports ExcelReportMaker.PublicConst
 Imports ExcelReportMaker.PublicModule
-Imports ExcelReportMaker.PublicClass.AppEnvInfo
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
 

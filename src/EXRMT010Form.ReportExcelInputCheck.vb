@@ -303,7 +303,7 @@ Partial Public Class EXRMT010Form
                     ' Steps over the rest of the current run. It also moves past the first row
                     ' that differs, which cannot match anyway.
                     While nextRow <= grdReportExcel.Rows.Count - 1
-                        If CType(rowSetup, String) <> grdReportExcel.Rows(nextRow).Cells(1).Value Then
+                        If rowSetup <> grdReportExcel.Rows(nextRow).Cells(1).Value Then
                             nextRow = nextRow + 1
                             Exit While
                         Else
@@ -315,7 +315,7 @@ Partial Public Class EXRMT010Form
                     ' [DT], [GH1]. This check runs at the first row of the run, so such a grid
                     ' gets this message rather than the order error the second [GH1] would raise.
                     While nextRow <= grdReportExcel.Rows.Count - 1
-                        If CType(rowSetup, String) = grdReportExcel.Rows(nextRow).Cells(1).Value Then
+                        If rowSetup = grdReportExcel.Rows(nextRow).Cells(1).Value Then
 
                             tabTableInfo.SelectedTab = tabReport
                             MsgBox("行設定 " + rowSetup + " は間を空けずに連続で設定してください。" _

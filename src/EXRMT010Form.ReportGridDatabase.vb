@@ -3,18 +3,6 @@ Imports System.IO
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
 
-    '終了フラグ
-
-    '変更フラグ
-
-    'Sub1変更フラグ
-
-    'Sub2変更フラグ
-
-    'スキップフラグ
-
-    'クリップボードフラグ
-
     '終了行を入力する
     Private Sub txtReportEndRow_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReportEndRow.Leave
 

@@ -3,10 +3,6 @@ Option Explicit On
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
 
-#Region "Windows フォーム デザイナーで必要です。"
-
-#End Region
-
 #Region "コントロール イベントプロシージャ"
     ''' <summary>
     ''' 帳票デザインテーブルの設定

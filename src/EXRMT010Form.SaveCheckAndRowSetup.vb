@@ -1,8 +1,6 @@
 Option Explicit On
 
 Imports System.IO
-Imports PublicModule
-Imports PublicModule.clsCommon
 
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
@@ -14,17 +12,6 @@ Partial Public Class EXRMT010Form
     ' Histroy      :
     '    1.00 新規作成
     '==========================================================
-
-#Region "コントロール"
-#End Region
-
-#Region "変数宣言"
-    '------------------------------------------------------
-    ' Form内 変数
-    '------------------------------------------------------
-    ' 変更フラグ
-
-#End Region
 
 #Region "テンプレート保存入力チェック"
     ''' <summary>

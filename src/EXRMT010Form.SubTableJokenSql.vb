@@ -1,15 +1,7 @@
 Option Explicit On
 
-Imports System.Data.SqlClient
-Imports System.Data.OleDb
-
 Partial Public Class EXRMT010Form
     Inherits System.Windows.Forms.Form
-
-#Region "フィールド"
-
-
-#End Region
 
     Private Function GetJokenSqlSub1Table(ByVal intMaxArrIndex As Integer, _
                                           ByVal strSub1TableNameAs As String, _

@@ -649,8 +649,8 @@ Partial Public Class EXRMT010Form
 		SetTableInfo(grdMainTable, cboMainTable.Text)
         ' The label is written before it is read back on the next line, so these two lines must
         ' stay in this order.
-        lblSub1MainTable.Text = CStr(cboMainTable.Text)
-        SetTableInfo(grdSub1MainTable, CStr(lblSub1MainTable.Text))
+        lblSub1MainTable.Text = cboMainTable.Text
+        SetTableInfo(grdSub1MainTable, lblSub1MainTable.Text)
 	End Sub
 	
 	'********************************************************************************

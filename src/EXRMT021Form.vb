@@ -910,10 +910,6 @@ Public Class EXRMT021Form
     Private Sub ControlKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                                 Handles txtGroupName.KeyPress
 
-        '分かりやすくするため変数にセット
-        Dim strTemp1 As String
-        strTemp1 = Me.ActiveControl.Name
-
         '半角数字・半角英字・全角のみ入力可とする
         If Not PublicModule.clsCommon.CheckInputKey(e.KeyChar, CommonClass.InputType.All) Then
             ' Characters that CheckInputKey rejects for InputType.All are dropped before they

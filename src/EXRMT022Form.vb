@@ -1,6 +1,3 @@
-Imports PublicModule
-Imports CommonClass
-
 Public Class EXRMT022Form
 
     Dim bolEndFlg As Boolean     '終了フラグ
@@ -213,8 +210,6 @@ Public Class EXRMT022Form
     End Sub
 
     Private Sub ControlKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtWord.KeyPress
-        Dim ControlName As String = Me.ActiveControl.Name
-
         If clsCommon.CheckInputKey(e.KeyChar, CommonClass.InputType.All) = False Then
             e.Handled = True
         End If

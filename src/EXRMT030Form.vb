@@ -1,5 +1,4 @@
 Imports Microsoft.VisualBasic
-Imports PublicModule
 
 ''' <summary>
 ''' Options dialog. The caller reads DialogResult, and after OK also reads the four properties,
