@@ -41,7 +41,7 @@ Public Class EXRMH020Form
         PublicModule.clsCommon.SetSubFormPosition(Me, 300, 190)
 
         '自身の最終更新日取得（実行ファイルの更新日付をバージョンとする）
-        Dim updatetionDate As DateTime = File.GetLastWriteTime(Application.ExecutablePath)
+        Dim dtmUpdateDate As DateTime = File.GetLastWriteTime(Application.ExecutablePath)
 
         'アプリケーションタイトル設定
         Me.lblProductName.Text = My.Application.Info.ProductName()
@@ -49,7 +49,7 @@ Public Class EXRMH020Form
         'バージョン表示設定
         Dim strVersion() As String = Application.ProductVersion.Split("."c)
         Me.lblVersion.Text = "Ver" & strVersion(0) & "." & strVersion(1) & _
-                             " (" & Format(updatetionDate, "yyyy/MM/dd") & ")"
+                             " (" & Format(dtmUpdateDate, "yyyy/MM/dd") & ")"
 
         ' Set this before adding the link, because the link spans the whole text and uses the text
         ' as the address to open.

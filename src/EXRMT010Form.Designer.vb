@@ -280,7 +280,7 @@ Partial Class EXRMT010Form
         Me.mnuGroupCount = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuGroupMax = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuGroupMin = New System.Windows.Forms.ToolStripMenuItem
-        Me.mnuGroupBer = New System.Windows.Forms.ToolStripSeparator
+        Me.mnuGroupBar = New System.Windows.Forms.ToolStripSeparator
         Me.mnuGroupCancel = New System.Windows.Forms.ToolStripMenuItem
         Me.lblBlank = New System.Windows.Forms.Label
         Me.grpBlank = New System.Windows.Forms.GroupBox
@@ -2511,7 +2511,7 @@ Partial Class EXRMT010Form
         '
         'mnuReportExcelGroup
         '
-        Me.mnuReportExcelGroup.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuGroupFirst, Me.mnuGroupSum, Me.mnuGroupCount, Me.mnuGroupMax, Me.mnuGroupMin, Me.mnuGroupBer, Me.mnuGroupCancel})
+        Me.mnuReportExcelGroup.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuGroupFirst, Me.mnuGroupSum, Me.mnuGroupCount, Me.mnuGroupMax, Me.mnuGroupMin, Me.mnuGroupBar, Me.mnuGroupCancel})
         Me.mnuReportExcelGroup.Name = "mnuContext"
         Me.mnuReportExcelGroup.Size = New System.Drawing.Size(217, 142)
         '
@@ -2547,10 +2547,10 @@ Partial Class EXRMT010Form
         Me.mnuGroupMin.Size = New System.Drawing.Size(216, 22)
         Me.mnuGroupMin.Text = "テーブル項目（最小）(&N)"
         '
-        'mnuGroupBer
+        'mnuGroupBar
         '
-        Me.mnuGroupBer.Name = "mnuGroupBer"
-        Me.mnuGroupBer.Size = New System.Drawing.Size(213, 6)
+        Me.mnuGroupBar.Name = "mnuGroupBar"
+        Me.mnuGroupBar.Size = New System.Drawing.Size(213, 6)
         '
         'mnuGroupCancel
         '

@@ -24,7 +24,7 @@ Partial Class EXRMT010Form
     Friend WithEvents mnuGroupCount As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuGroupMin As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuGroupMax As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuGroupBer As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuGroupBar As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuGroupCancel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblReportGroupName3 As System.Windows.Forms.Label
     Friend WithEvents cboReportGroupName3 As System.Windows.Forms.ComboBox

@@ -125,7 +125,7 @@ Partial Public Class EXRMT010Form
                 Dim wrkError As Boolean = False
                 ' True only on the first row of a run of one marker, so the continuity and group
                 ' checks below run once per run.
-                Dim wrkBack2 As Boolean = False
+                Dim wrkContinueCheck As Boolean = False
 
                 ' A value that is none of the ten markers sets neither flag and keeps pRow
                 ' unchanged.
@@ -139,7 +139,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 1 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -154,7 +154,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 2 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -169,7 +169,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 3 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -184,7 +184,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 4 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -199,7 +199,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 5 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -214,7 +214,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 6 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -229,7 +229,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 7 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -244,7 +244,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 8 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -259,7 +259,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 9 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -274,7 +274,7 @@ Partial Public Class EXRMT010Form
 
                         ' 初めて設定された場合は連続チェック対象
                         If pRow < 10 Then
-                            wrkBack2 = True
+                            wrkContinueCheck = True
                         End If
 
                         ' 今回設定値を保持
@@ -296,7 +296,7 @@ Partial Public Class EXRMT010Form
                 End If
 
                 ' 同じ設定は連続化しているかをチェック
-                If wrkBack2 = True Then
+                If wrkContinueCheck = True Then
 
                     ' 同じ設定が離れて存在する場合
                     Dim nextRow As Integer = kRows + 1
@@ -333,7 +333,7 @@ Partial Public Class EXRMT010Form
                 ' ２；各行の行設定に必要な情報があることをチェック
 
                 ' グループタイプの場合、列選択要
-                If wrkBack2 = True Then
+                If wrkContinueCheck = True Then
                     ' Which group fields are required follows the marker of this run. A
                     ' level-n value needs group fields n down to 1 all
                     ' filled, checked from the deepest level upward, so focus goes to the deepest

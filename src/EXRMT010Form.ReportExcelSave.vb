@@ -199,13 +199,13 @@ Partial Public Class EXRMT010Form
             ' "A" & vbLf & "B" & vbLf gives 3 pieces and SqlCount 2.
             value(row, 0) = "SqlCount=" : value(row, 1) = Sql.Count(Function(s) s <> "") : row = row + 1
 
-            Dim SqlCoun As Integer = 0
+            Dim intSqlCount As Integer = 0
             For Each _Sql As String In Sql
                 ' Empty pieces are skipped and the counter only advances on written lines, so the
                 ' Sql keys are numbered 1, 2, 3 with no gaps.
                 If _Sql <> "" Then
-                    value(row, 0) = "Sql" & CStr(SqlCoun + 1) & "=" : value(row, 1) = _Sql : row = row + 1
-                    SqlCoun = SqlCoun + 1
+                    value(row, 0) = "Sql" & CStr(intSqlCount + 1) & "=" : value(row, 1) = _Sql : row = row + 1
+                    intSqlCount = intSqlCount + 1
                 End If
             Next
 

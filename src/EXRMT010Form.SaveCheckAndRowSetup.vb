@@ -190,7 +190,7 @@ Partial Public Class EXRMT010Form
         Dim i As Integer
 
         ' This is a Boolean that records whether any row is typed [PH].
-        Dim intGroupChageFg As Boolean
+        Dim bolGroupChangeFlg As Boolean
 
         Dim intReportStartRow As Integer
         Dim intReportEndRow As Integer
@@ -221,15 +221,15 @@ Partial Public Class EXRMT010Form
         ' ページタイプが選択されている場合
         '-----------------------------------
         If grpPage.Enabled = True Then
-            intGroupChageFg = False
+            bolGroupChangeFlg = False
             For i = 0 To grdReportExcel.Rows.Count - 1
                 If grdReportExcel.Rows(i).Cells(1).Value = "[PH]" Then
-                    intGroupChageFg = True
+                    bolGroupChangeFlg = True
                     Exit For
                 End If
             Next i
 
-            If intGroupChageFg = True Then
+            If bolGroupChangeFlg = True Then
                 If rdbPage1.Checked = True Then
                     rdbPage2.Checked = True
                 End If

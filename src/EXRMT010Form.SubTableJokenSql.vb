@@ -11,7 +11,7 @@ Partial Public Class EXRMT010Form
                                           ByRef intJokenCount As Integer, _
                                           ByVal bolViewColumn As Boolean) As String
         Dim strSQL As String = String.Empty
-        Dim intArrCass As Integer
+        Dim intArrIndex As Integer
         Dim intMarkStartIndex As Integer 'マークが設定されたセル列のインデックスを格納します。
         Dim intValueStartIndex As Integer        '値が設定されたセル列のインデックスを格納します。
         Dim strStartDateStartBrackets As String  '開始日の始まり囲い文字を格納します。
@@ -30,7 +30,7 @@ Partial Public Class EXRMT010Form
         End If
 
         'シート数分のループ開始
-        For intArrCass = 0 To intMaxArrIndex
+        For intArrIndex = 0 To intMaxArrIndex
             intMarkStartIndex = 0
             intValueStartIndex = 0
             strStartDateStartBrackets = ""
@@ -57,11 +57,11 @@ Partial Public Class EXRMT010Form
                 End Select
 
                 '条件値が入力されている場合
-                If arrSub1InputData(intArrCass, intMarkStartIndex) <> "" Or 
-                   arrSub1InputData(intArrCass, intValueStartIndex) <> "" Then
+                If arrSub1InputData(intArrIndex, intMarkStartIndex) <> "" Or 
+                   arrSub1InputData(intArrIndex, intValueStartIndex) <> "" Then
 
                     '副問い合わせ1のデータ型が「時刻型」の場合
-                    If arrSub1InputData(intArrCass, colSub1TypeKbn.Index) = "3" Then
+                    If arrSub1InputData(intArrIndex, colSub1TypeKbn.Index) = "3" Then
 
                         Select Case True
                             '「データベース」が「Oracle」の場合
@@ -78,9 +78,9 @@ Partial Public Class EXRMT010Form
                     Else
 
                         '副問い合わせ1の型が文字列型の場合
-                        If arrSub1InputData(intArrCass, colSub1Type.Index) = "NCHAR" Or
-                         arrSub1InputData(intArrCass, colSub1Type.Index) = "NVARCHAR" Or
-                         arrSub1InputData(intArrCass, colSub1Type.Index) = "NVARCHAR2" Then
+                        If arrSub1InputData(intArrIndex, colSub1Type.Index) = "NCHAR" Or
+                         arrSub1InputData(intArrIndex, colSub1Type.Index) = "NVARCHAR" Or
+                         arrSub1InputData(intArrIndex, colSub1Type.Index) = "NVARCHAR2" Then
                             strStartDateStartBrackets = "N"
                             strStartDateEndBrackets = ""
                         Else
@@ -90,8 +90,8 @@ Partial Public Class EXRMT010Form
                     End If
 
                     '副問い合わせ1の値にカンマが含まれる場合
-                    If InStr(arrSub1InputData(intArrCass, intValueStartIndex), ",") <> 0 Then
-                        arrSetValue = arrSub1InputData(intArrCass, intValueStartIndex).ToString.Split(",")
+                    If InStr(arrSub1InputData(intArrIndex, intValueStartIndex), ",") <> 0 Then
+                        arrSetValue = arrSub1InputData(intArrIndex, intValueStartIndex).ToString.Split(",")
                         intSetCount = 0
 
                         '複数の値が設定された文字数の数分繰り返し
@@ -106,9 +106,9 @@ Partial Public Class EXRMT010Form
                                 If intSetCount = 0 Then
                                     strSQL += " AND (" & _
                                               strSub1TableNameAs & "." & _
-                                              arrSub1InputData(intArrCass, colSub1Name.Index) & _
+                                              arrSub1InputData(intArrIndex, colSub1Name.Index) & _
                                               strMarkOuterJoin & " " & _
-                                              arrSub1InputData(intArrCass, intMarkStartIndex) & " " & _
+                                              arrSub1InputData(intArrIndex, intMarkStartIndex) & " " & _
                                               strStartDateStartBrackets & _
                                               Replace(strValue, "[", "para[") & _
                                               strStartDateEndBrackets & _
@@ -118,9 +118,9 @@ Partial Public Class EXRMT010Form
                                 Else
                                     strSQL += " OR " & _
                                               strSub1TableNameAs & "." & _
-                                              arrSub1InputData(intArrCass, colSub1Name.Index) & _
+                                              arrSub1InputData(intArrIndex, colSub1Name.Index) & _
                                               strMarkOuterJoin & " " & _
-                                              arrSub1InputData(intArrCass, intMarkStartIndex) & " " & _
+                                              arrSub1InputData(intArrIndex, intMarkStartIndex) & " " & _
                                               strStartDateStartBrackets & _
                                               Replace(strValue, "[", "para[") & _
                                               strStartDateEndBrackets & _
@@ -139,7 +139,7 @@ Partial Public Class EXRMT010Form
 
                                 '条件設定名を指定する
                                 arrJokenName(intJokenCount) = Replace(Replace(strValue, "'", ""), "[", "para[")
-                                arrJokenTypeKbn(intJokenCount) = arrSub1InputData(intArrCass, colSub1TypeKbn.Index)
+                                arrJokenTypeKbn(intJokenCount) = arrSub1InputData(intArrIndex, colSub1TypeKbn.Index)
                                 intJokenCount += 1
                             End If
                         Next
@@ -152,29 +152,29 @@ Partial Public Class EXRMT010Form
 
                         '表示される項目を出力する場合
                         If Not bolViewColumn Or (bolViewColumn And _
-                                                 InStr(arrSub1InputData(intArrCass, intValueStartIndex), "[") = 0 And _
-                                                 InStr(arrSub1InputData(intArrCass, intValueStartIndex), "]") = 0) Then
+                                                 InStr(arrSub1InputData(intArrIndex, intValueStartIndex), "[") = 0 And _
+                                                 InStr(arrSub1InputData(intArrIndex, intValueStartIndex), "]") = 0) Then
                             strSQL += " AND " & _
                                       strSub1TableNameAs & "." & _
-                                      arrSub1InputData(intArrCass, colSub1Name.Index) & _
+                                      arrSub1InputData(intArrIndex, colSub1Name.Index) & _
                                       strMarkOuterJoin & " " & _
-                                      arrSub1InputData(intArrCass, intMarkStartIndex) & " " & _
+                                      arrSub1InputData(intArrIndex, intMarkStartIndex) & " " & _
                                       strStartDateStartBrackets & _
-                                      Replace(arrSub1InputData(intArrCass, intValueStartIndex), "[", "para[") & _
+                                      Replace(arrSub1InputData(intArrIndex, intValueStartIndex), "[", "para[") & _
                             strStartDateEndBrackets & Chr(13) & Chr(10)
                         End If
 
                         '対象の値がパラメータの場合
-                        If InStr(arrSub1InputData(intArrCass, intValueStartIndex), "[") <> 0 And _
-                           InStr(arrSub1InputData(intArrCass, intValueStartIndex), "]") <> 0 Then
+                        If InStr(arrSub1InputData(intArrIndex, intValueStartIndex), "[") <> 0 And _
+                           InStr(arrSub1InputData(intArrIndex, intValueStartIndex), "]") <> 0 Then
 
                             '配列の要素数を追加する
                             ReDim Preserve arrJokenName(intJokenCount)
                             ReDim Preserve arrJokenTypeKbn(intJokenCount)
 
                             '副問い合わせのパラメータの場合
-                            arrJokenName(intJokenCount) = Replace(Replace(Replace(Replace(arrSub1InputData(intArrCass, intValueStartIndex), "'", ""), "%[", "["), "]%", "]"), "[", "para[")
-                            arrJokenTypeKbn(intJokenCount) = arrSub1InputData(intArrCass, colSub1TypeKbn.Index)
+                            arrJokenName(intJokenCount) = Replace(Replace(Replace(Replace(arrSub1InputData(intArrIndex, intValueStartIndex), "'", ""), "%[", "["), "]%", "]"), "[", "para[")
+                            arrJokenTypeKbn(intJokenCount) = arrSub1InputData(intArrIndex, colSub1TypeKbn.Index)
                             intJokenCount += 1
                         End If
                     End If
@@ -193,7 +193,7 @@ Partial Public Class EXRMT010Form
                                           ByRef intJokenCount As Integer, _
                                           ByVal bolViewColumn As Boolean) As String
         Dim strSQL As String = String.Empty
-        Dim intArrCass As Integer
+        Dim intArrIndex As Integer
         Dim intMarkStartIndex As Integer 'マークが設定されたセル列のインデックスを格納します。
         Dim intValueStartIndex As Integer        '値が設定されたセル列のインデックスを格納します。
         Dim strStartDateStartBrackets As String  '開始日の始まり囲い文字を格納します。
@@ -212,7 +212,7 @@ Partial Public Class EXRMT010Form
         End If
 
         'シート数分のループ開始
-        For intArrCass = 0 To intMaxArrIndex
+        For intArrIndex = 0 To intMaxArrIndex
             intMarkStartIndex = 0
             intValueStartIndex = 0
             strStartDateStartBrackets = ""
@@ -239,11 +239,11 @@ Partial Public Class EXRMT010Form
                 End Select
 
                 '条件値が入力されている場合
-                If arrSub2InputData(intArrCass, intMarkStartIndex) <> "" Or
-                   arrSub2InputData(intArrCass, intValueStartIndex) <> "" Then
+                If arrSub2InputData(intArrIndex, intMarkStartIndex) <> "" Or
+                   arrSub2InputData(intArrIndex, intValueStartIndex) <> "" Then
 
                     '副問い合わせ2のデータ型が「時刻型」の場合
-                    If arrSub2InputData(intArrCass, colSub2TypeKbn.Index) = "3" Then
+                    If arrSub2InputData(intArrIndex, colSub2TypeKbn.Index) = "3" Then
 
                         Select Case True
                             '「データベース」が「Oracle」の場合
@@ -260,9 +260,9 @@ Partial Public Class EXRMT010Form
                     Else
 
                         '副問い合わせ2の型が文字列型の場合
-                        If arrSub2InputData(intArrCass, colSub2Type.Index) = "NCHAR" Or
-                         arrSub2InputData(intArrCass, colSub2Type.Index) = "NVARCHAR" Or
-                         arrSub2InputData(intArrCass, colSub2Type.Index) = "NVARCHAR2" Then
+                        If arrSub2InputData(intArrIndex, colSub2Type.Index) = "NCHAR" Or
+                         arrSub2InputData(intArrIndex, colSub2Type.Index) = "NVARCHAR" Or
+                         arrSub2InputData(intArrIndex, colSub2Type.Index) = "NVARCHAR2" Then
                             strStartDateStartBrackets = "N"
                             strStartDateEndBrackets = ""
                         Else
@@ -272,8 +272,8 @@ Partial Public Class EXRMT010Form
                     End If
 
                     '副問い合わせ2の値にカンマが含まれる場合
-                    If InStr(arrSub2InputData(intArrCass, intValueStartIndex), ",") <> 0 Then
-                        arrSetValue = arrSub2InputData(intArrCass, intValueStartIndex).ToString.Split(",")
+                    If InStr(arrSub2InputData(intArrIndex, intValueStartIndex), ",") <> 0 Then
+                        arrSetValue = arrSub2InputData(intArrIndex, intValueStartIndex).ToString.Split(",")
                         intSetCount = 0
 
                         '複数の値が設定された文字数の数分繰り返し
@@ -288,9 +288,9 @@ Partial Public Class EXRMT010Form
                                 If intSetCount = 0 Then
                                     strSQL += " AND (" & _
                                               strSub2TableNameAs & "." & _
-                                              arrSub2InputData(intArrCass, colSub2Name.Index) & _
+                                              arrSub2InputData(intArrIndex, colSub2Name.Index) & _
                                               strMarkOuterJoin & " " & _
-                                              arrSub2InputData(intArrCass, intMarkStartIndex) & " " & _
+                                              arrSub2InputData(intArrIndex, intMarkStartIndex) & " " & _
                                               strStartDateStartBrackets & _
                                               Replace(strValue, "[", "para[") & _
                                               strStartDateEndBrackets & _
@@ -300,9 +300,9 @@ Partial Public Class EXRMT010Form
                                 Else
                                     strSQL += " OR " & _
                                               strSub2TableNameAs & "." & _
-                                              arrSub2InputData(intArrCass, colSub2Name.Index) & _
+                                              arrSub2InputData(intArrIndex, colSub2Name.Index) & _
                                               strMarkOuterJoin & " " & _
-                                              arrSub2InputData(intArrCass, intMarkStartIndex) & " " & _
+                                              arrSub2InputData(intArrIndex, intMarkStartIndex) & " " & _
                                               strStartDateStartBrackets & _
                                               Replace(strValue, "[", "para[") & _
                                               strStartDateEndBrackets & _
@@ -321,7 +321,7 @@ Partial Public Class EXRMT010Form
 
                                 '条件設定名を指定する
                                 arrJokenName(intJokenCount) = Replace(Replace(strValue, "'", ""), "[", "para[")
-                                arrJokenTypeKbn(intJokenCount) = arrSub2InputData(intArrCass, colSub2TypeKbn.Index)
+                                arrJokenTypeKbn(intJokenCount) = arrSub2InputData(intArrIndex, colSub2TypeKbn.Index)
                                 intJokenCount += 1
                             End If
                         Next
@@ -334,29 +334,29 @@ Partial Public Class EXRMT010Form
 
                         '表示される項目を出力する場合
                         If Not bolViewColumn Or (bolViewColumn And _
-                                                 InStr(arrSub2InputData(intArrCass, intValueStartIndex), "[") = 0 And _
-                                                 InStr(arrSub2InputData(intArrCass, intValueStartIndex), "]") = 0) Then
+                                                 InStr(arrSub2InputData(intArrIndex, intValueStartIndex), "[") = 0 And _
+                                                 InStr(arrSub2InputData(intArrIndex, intValueStartIndex), "]") = 0) Then
                             strSQL += " AND " & _
                                       strSub2TableNameAs & "." & _
-                                      arrSub2InputData(intArrCass, colSub2Name.Index) & _
+                                      arrSub2InputData(intArrIndex, colSub2Name.Index) & _
                                       strMarkOuterJoin & " " & _
-                                      arrSub2InputData(intArrCass, intMarkStartIndex) & " " & _
+                                      arrSub2InputData(intArrIndex, intMarkStartIndex) & " " & _
                                       strStartDateStartBrackets & _
-                                      Replace(arrSub2InputData(intArrCass, intValueStartIndex), "[", "para[") & _
+                                      Replace(arrSub2InputData(intArrIndex, intValueStartIndex), "[", "para[") & _
                                       strStartDateEndBrackets & Chr(13) & Chr(10)
                         End If
 
                         '対象の値がパラメータの場合
-                        If InStr(arrSub2InputData(intArrCass, intValueStartIndex), "[") <> 0 And _
-                           InStr(arrSub2InputData(intArrCass, intValueStartIndex), "]") <> 0 Then
+                        If InStr(arrSub2InputData(intArrIndex, intValueStartIndex), "[") <> 0 And _
+                           InStr(arrSub2InputData(intArrIndex, intValueStartIndex), "]") <> 0 Then
 
                             '配列の要素数を追加する
                             ReDim Preserve arrJokenName(intJokenCount)
                             ReDim Preserve arrJokenTypeKbn(intJokenCount)
 
                             '副問い合わせのパラメータの場合
-                            arrJokenName(intJokenCount) = Replace(Replace(Replace(Replace(arrSub2InputData(intArrCass, intValueStartIndex), "'", ""), "%[", "["), "]%", "]"), "[", "para[")
-                            arrJokenTypeKbn(intJokenCount) = arrSub2InputData(intArrCass, colSub2TypeKbn.Index)
+                            arrJokenName(intJokenCount) = Replace(Replace(Replace(Replace(arrSub2InputData(intArrIndex, intValueStartIndex), "'", ""), "%[", "["), "]%", "]"), "[", "para[")
+                            arrJokenTypeKbn(intJokenCount) = arrSub2InputData(intArrIndex, colSub2TypeKbn.Index)
                             intJokenCount += 1
                         End If
                     End If
