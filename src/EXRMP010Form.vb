@@ -896,9 +896,9 @@ Public Class EXRMP010Form
 
                     Select Case obj
 
-                        Case "1"
+                        Case STR_TYPEKBN_CHAR
 
-                        Case "2"
+                        Case STR_TYPEKBN_NUMERIC
 
                             If Not IsNumeric(row.Cells(colNaiyo.Name).Value) Then
 
@@ -909,7 +909,7 @@ Public Class EXRMP010Form
 
                             End If
 
-                        Case "3"
+                        Case STR_TYPEKBN_DATE
 
                             If Not IsDate(row.Cells(colNaiyo.Name).Value) Then
 
@@ -920,7 +920,7 @@ Public Class EXRMP010Form
 
                             End If
 
-                        Case "4"
+                        Case STR_TYPEKBN_YESNO
 
                             Select Case StrConv(row.Cells(colNaiyo.Name).Value, VbStrConv.Uppercase)
 
@@ -1272,19 +1272,19 @@ Public Class EXRMP010Form
         '抽出条件セット
         For i = 1 To iMax
 
-            If objCells(i, 1) = "[JOKEN]" Then Exit For
+            If objCells(i, INT_COL_SECTION) = "[JOKEN]" Then Exit For
 
         Next
 
         i = i + 1
 
-        Do Until objCells(i, 1) = ""
+        Do Until objCells(i, INT_COL_KEY) = ""
 
-            Select Case objCells(i, 1)
+            Select Case objCells(i, INT_COL_KEY)
 
                 Case "JokenCount="
 
-                    If CInt(objCells(i, 2)) <> 0 Then
+                    If CInt(objCells(i, INT_COL_VALUE)) <> 0 Then
 
                         '抽出条件見出し項目
                         grdList.Rows.Add()
@@ -1300,10 +1300,10 @@ Public Class EXRMP010Form
 
                     grdList.Rows.Add()
                     intRowIndex = grdList.Rows.Count - 1
-                    grdList.Rows(intRowIndex).Cells(colName.Name).Value = Replace(Replace(Replace(objCells(i, 2), "para[※", ""), "para[", ""), "]", "")
+                    grdList.Rows(intRowIndex).Cells(colName.Name).Value = Replace(Replace(Replace(objCells(i, INT_COL_JOKENNAME), "para[※", ""), "para[", ""), "]", "")
                     grdList.Rows(intRowIndex).Cells(colNaiyo.Name).Value = ""
-                    grdList.Rows(intRowIndex).Cells(colJokenName.Name).Value = objCells(i, 2)
-                    grdList.Rows(intRowIndex).Cells(colJokenTypeKbn.Name).Value = objCells(i, 3)
+                    grdList.Rows(intRowIndex).Cells(colJokenName.Name).Value = objCells(i, INT_COL_JOKENNAME)
+                    grdList.Rows(intRowIndex).Cells(colJokenTypeKbn.Name).Value = objCells(i, INT_COL_JOKENTYPEKBN)
                     grdList.Rows(intRowIndex).Cells(colInputRowIndex.Name).Value = ""
 
                     If InStr(grdList.Rows(intRowIndex).Cells(colJokenName.Name).Value, "[※") <> 0 Then grdList.Rows(intRowIndex).Cells(colNaiyo.Name).Style.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 192))
@@ -1317,19 +1317,19 @@ Public Class EXRMP010Form
         '入力値セット
         For i = 1 To iMax
 
-            If objCells(i, 1) = "[INPUT]" Then Exit For
+            If objCells(i, INT_COL_SECTION) = "[INPUT]" Then Exit For
 
         Next
 
         i = i + 1
 
-        Do Until objCells(i, 1) = ""
+        Do Until objCells(i, INT_COL_KEY) = ""
 
-            Select Case objCells(i, 1)
+            Select Case objCells(i, INT_COL_KEY)
 
                 Case "InputCount="
 
-                    If CInt(objCells(i, 2)) <> 0 Then
+                    If CInt(objCells(i, INT_COL_VALUE)) <> 0 Then
 
                         '入力項目見出し項目
                         grdList.Rows.Add()
@@ -1345,10 +1345,10 @@ Public Class EXRMP010Form
 
                     grdList.Rows.Add()
                     intRowIndex = grdList.Rows.Count - 1
-                    grdList.Rows(intRowIndex).Cells(colName.Name).Value = Replace(Replace(objCells(i, 2), "inp[", ""), "]", "")
+                    grdList.Rows(intRowIndex).Cells(colName.Name).Value = Replace(Replace(objCells(i, INT_COL_JOKENNAME), "inp[", ""), "]", "")
                     grdList.Rows(intRowIndex).Cells(colNaiyo.Name).Value = ""
-                    grdList.Rows(intRowIndex).Cells(colJokenName.Name).Value = objCells(i, 2)
-                    grdList.Rows(intRowIndex).Cells(colJokenTypeKbn.Name).Value = objCells(i, 3)
+                    grdList.Rows(intRowIndex).Cells(colJokenName.Name).Value = objCells(i, INT_COL_JOKENNAME)
+                    grdList.Rows(intRowIndex).Cells(colJokenTypeKbn.Name).Value = objCells(i, INT_COL_JOKENTYPEKBN)
                     grdList.Rows(intRowIndex).Cells(colInputRowIndex.Name).Value = ""
 
                     For k = 0 To intRowIndex - 1

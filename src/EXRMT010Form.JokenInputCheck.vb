@@ -152,7 +152,7 @@ Partial Class EXRMT010Form
 				' other than 1 to 4 pass with no value check.
 				Select Case varBuff
 					'1:文字列型
-					Case "1"
+					Case STR_TYPEKBN_CHAR
 						'特殊文字の変換
 						row.Cells(strJokenValueColumn).Value = _
 						Replace(row.Cells(strJokenValueColumn).Value, """", "'")
@@ -210,7 +210,7 @@ Partial Class EXRMT010Form
 							End If
 						End If
 					'2:数値型
-					Case "2"
+					Case STR_TYPEKBN_NUMERIC
 						'LIKEを使用しているか調べる
 						If InStr(row.Cells(strJokenMarkColumn).Value, "LIKE") <> 0 Then
 							' Any operator that contains LIKE is rejected here, including one such
@@ -278,7 +278,7 @@ Partial Class EXRMT010Form
 							End If
 						End If
 					'3:日付型
-					Case "3"
+					Case STR_TYPEKBN_DATE
 						'LIKEを使用しているか調べる
 						If InStr(row.Cells(strJokenMarkColumn).Value, "LIKE") <> 0 Then
 							If grdList.Name = grdMainTable.Name Then
@@ -344,7 +344,7 @@ Partial Class EXRMT010Form
 							End If
 						End If
 					'4:Yes/No型
-					Case "4"
+					Case STR_TYPEKBN_YESNO
 						'条件式が大なり，小なり，LIKEだった場合エラー
 						If InStr(row.Cells(strJokenMarkColumn).Value, ">") <> 0 _
 						Or InStr(row.Cells(strJokenMarkColumn).Value, "<") <> 0 _

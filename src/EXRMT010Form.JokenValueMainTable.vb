@@ -67,7 +67,7 @@ Partial Public Class EXRMT010Form
                             If strValue <> "" Then
                                 strValue += ","
                             End If
-                            If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = "1" Then
+                            If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = STR_TYPEKBN_CHAR Then
                                 ' Type 1 values are quoted, so any single quotes the user typed
                                 ' are dropped first to avoid doubled quoting.
                                 strValue += "'[" & strName2 & Replace(strWork, "'", "") & "]'"
@@ -79,7 +79,7 @@ Partial Public Class EXRMT010Form
                     Else
                         grdList.CurrentCell.Value = Replace(grdList.CurrentCell.Value, "[※", "")
                         grdList.CurrentCell.Value = Replace(Replace(grdList.CurrentCell.Value, "[", ""), "]", "")
-                        If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = "1" Then
+                        If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = STR_TYPEKBN_CHAR Then
                             ' The condition mark is read from the column just left of the value
                             ' column, so each mark column must stay directly before its value
                             ' column.
@@ -112,7 +112,7 @@ Partial Public Class EXRMT010Form
                     If Mid(strValue, 1, 1) = """" And Strings.Right(strValue, 1) = """" Or Mid(strValue, 1, 1) = "[" And Strings.Right(strValue, 1) = "]" Then
                         strValue = Mid(strValue, 2, Len(strValue) - 2)
                     End If
-                    If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = "1" Then
+                    If grdList.Rows(grdList.CurrentCell.RowIndex).Cells(strTypeKbnName).Value = STR_TYPEKBN_CHAR Then
                         If InStr(grdList.Rows(grdList.CurrentCell.RowIndex).Cells(grdList.CurrentCell.ColumnIndex - 1).Value, "LIKE") <> 0 Then
                             grdList.CurrentCell.Value = "'[" & strName2 & strValue & "]%'"
                         Else

@@ -46,7 +46,7 @@ Partial Public Class EXRMT010Form
 
                     ' Quoting applies only when the row's type code is "1"; otherwise the trimmed
                     ' text is stored unquoted.
-                    If grdMainTable.Rows(e.RowIndex).Cells(colMainTypeKbn.Name).Value = "1" Then
+                    If grdMainTable.Rows(e.RowIndex).Cells(colMainTypeKbn.Name).Value = STR_TYPEKBN_CHAR Then
                         'IN句
 
                         If InStr(e.Value, ",") <> 0 Then
@@ -433,7 +433,7 @@ Partial Public Class EXRMT010Form
                     e.Value = Replace(e.Value, """", "'")           'ダブルクォーテーションはシングルクォーテーションに変換
                     e.Value = Trim(e.Value)                          '前後のスペースを削除
 
-                    If grdSub1Table.Rows(e.RowIndex).Cells(colSub1TypeKbn.Name).Value = "1" Then
+                    If grdSub1Table.Rows(e.RowIndex).Cells(colSub1TypeKbn.Name).Value = STR_TYPEKBN_CHAR Then
                         'IN句
 
                         If InStr(e.Value, ",") <> 0 Then

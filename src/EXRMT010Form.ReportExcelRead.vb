@@ -67,9 +67,9 @@ Partial Public Class EXRMT010Form
             '作成日付セル、シート名セル、PC名セルの挿入処理
             If TableSheetFlg = False Then
                 ' When there is no "system" sheet, a new column A is inserted and the existing
-                ' columns shift right (-4161 is Excel's xlShiftToRight). The used range measured
+                ' columns shift right (INT_XLS_TORIGHT is Excel's xlShiftToRight). The used range measured
                 ' below already includes this column.
-                .Columns(1).Insert(Shift:=-4161)
+                .Columns(1).Insert(Shift:=INT_XLS_TORIGHT)
                 .Columns(1).ColumnWidth = 5
             End If
 
@@ -215,18 +215,18 @@ Partial Public Class EXRMT010Form
                 ' the row after its header to the first blank column-1 cell, and unknown keys are
                 ' skipped.
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[EXCEL]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[EXCEL]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "Output="
                             ' An unlisted value leaves the current selection unchanged; the same
                             ' holds for "NoData=" and "Database=".
-                            Select Case arrTemplate(parRowIndex, 2)
+                            Select Case arrTemplate(parRowIndex, INT_COL_VALUE)
                                 Case "1"
                                     rdbOutput1.Checked = True
                                 Case "2"
@@ -235,7 +235,7 @@ Partial Public Class EXRMT010Form
                                     rdbOutput3.Checked = True
                             End Select
                         Case "NoData="
-                            Select Case arrTemplate(parRowIndex, 2)
+                            Select Case arrTemplate(parRowIndex, INT_COL_VALUE)
                                 Case "1"
                                     rdbNoData1.Checked = True
                                 Case "2"
@@ -244,20 +244,20 @@ Partial Public Class EXRMT010Form
                         Case "BlankRow="
                             ' "0" selects rdbBlank1. Any other value, including a blank cell,
                             ' selects rdbBlank2 and is copied into txtBlankRow as is.
-                            If arrTemplate(parRowIndex, 2) = "0" Then
+                            If arrTemplate(parRowIndex, INT_COL_VALUE) = "0" Then
                                 rdbBlank1.Checked = True
                             Else
                                 rdbBlank2.Checked = True
-                                txtBlankRow.Text = arrTemplate(parRowIndex, 2)
+                                txtBlankRow.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                             End If
                         Case "PageRow="
                             ' Skipped when print title rows caused grpPage to be disabled above.
                             If grpPage.Enabled = True Then
-                                If arrTemplate(parRowIndex, 2) = "0" Then
+                                If arrTemplate(parRowIndex, INT_COL_VALUE) = "0" Then
                                     rdbPage1.Checked = True
                                 Else
                                     rdbPage2.Checked = True
-                                    txtPageRow.Text = arrTemplate(parRowIndex, 2)
+                                    txtPageRow.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                                 End If
                             End If
                     End Select
@@ -266,16 +266,16 @@ Partial Public Class EXRMT010Form
                 Loop
 
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[DATABASE]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[DATABASE]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "Database="
-                            Select Case arrTemplate(parRowIndex, 2)
+                            Select Case arrTemplate(parRowIndex, INT_COL_VALUE)
                                 Case "1"
                                     rdbDatabase1.Checked = True
                                 Case "2"
@@ -286,15 +286,15 @@ Partial Public Class EXRMT010Form
                                     rdbDatabase4.Checked = True
                             End Select
                         Case "ServerName="
-                            txtServerName.Text = arrTemplate(parRowIndex, 2)
+                            txtServerName.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                         Case "DatabaseName="
-                            txtDatabaseName.Text = arrTemplate(parRowIndex, 2)
+                            txtDatabaseName.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                         Case "UserName="
-                            txtUserName.Text = arrTemplate(parRowIndex, 2)
+                            txtUserName.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                         Case "Password="
-                            txtPassword.Text = arrTemplate(parRowIndex, 2)
+                            txtPassword.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                         Case "AccessPath="
-                            lblAccessPath.Text = arrTemplate(parRowIndex, 2)
+                            lblAccessPath.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
                     End Select
 
                     parRowIndex = parRowIndex + 1
@@ -310,21 +310,21 @@ Partial Public Class EXRMT010Form
                 End If
 
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[MAIN]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[MAIN]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "TableName="
                             ' The name stays in the combo even when the database lacks it; the
                             ' user only gets a warning.
-                            cboMainTable.Text = arrTemplate(parRowIndex, 2)
+                            cboMainTable.Text = arrTemplate(parRowIndex, INT_COL_VALUE)
 
-                            If cboMainTable.Items.Contains(arrTemplate(parRowIndex, 2)) = False Then
-                                MsgBox("メインテーブル（" & arrTemplate(parRowIndex, 2) & "）がデータベースに存在しません。" & vbCrLf & "再度、メインテーブルを指定しなおして下さい。", _
+                            If cboMainTable.Items.Contains(arrTemplate(parRowIndex, INT_COL_VALUE)) = False Then
+                                MsgBox("メインテーブル（" & arrTemplate(parRowIndex, INT_COL_VALUE) & "）がデータベースに存在しません。" & vbCrLf & "再度、メインテーブルを指定しなおして下さい。", _
                                        MsgBoxStyle.Exclamation, _
                                        My.Application.Info.ProductName)
                             End If
@@ -337,29 +337,29 @@ Partial Public Class EXRMT010Form
                         Case Else
                             '項目名の一致するリスト位置に設定
                             For parGridIndex = 0 To grdMainTable.RowCount - 1
-                                If grdMainTable.Rows(parGridIndex).Cells(colMainName.Name).Value = arrTemplate(parRowIndex, 2) Then
+                                If grdMainTable.Rows(parGridIndex).Cells(colMainName.Name).Value = arrTemplate(parRowIndex, INT_COL_NAME) Then
                                     'メインテーブル項目出力
-                                    If arrTemplate(parRowIndex, 6) = "True" Then
+                                    If arrTemplate(parRowIndex, INT_COL_OUTPUT) = "True" Then
                                         grdMainTable.Rows(parGridIndex).Cells(colMainOutput.Name).Value = True
                                     Else
                                         grdMainTable.Rows(parGridIndex).Cells(colMainOutput.Name).Value = False
                                     End If
                                     'メインテーブル項目並び順
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainSortNo.Name).Value = arrTemplate(parRowIndex, 7)
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainSortNo.Name).Value = arrTemplate(parRowIndex, INT_COL_SORTNO)
                                     'メインテーブル項目並び順
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainSort.Name).Value = arrTemplate(parRowIndex, 8)
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainSort.Name).Value = arrTemplate(parRowIndex, INT_COL_SORT)
                                     'メインテーブル項目条件１マーク
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark1.Name).Value = arrTemplate(parRowIndex, 9)
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark1.Name).Value = arrTemplate(parRowIndex, INT_COL_JOKENMARK1)
                                     'メインテーブル項目条件１内容
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue1.Name).Value = Replace(arrTemplate(parRowIndex, 10), """", "'")
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue1.Name).Value = Replace(arrTemplate(parRowIndex, INT_COL_JOKENVALUE1), """", "'")
                                     'メインテーブル項目条件２マーク
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark2.Name).Value = arrTemplate(parRowIndex, 11)
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark2.Name).Value = arrTemplate(parRowIndex, INT_COL_JOKENMARK2)
                                     'メインテーブル項目条件２内容
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue2.Name).Value = Replace(arrTemplate(parRowIndex, 12), """", "'")
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue2.Name).Value = Replace(arrTemplate(parRowIndex, INT_COL_JOKENVALUE2), """", "'")
                                     'メインテーブル項目条件３マーク
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark3.Name).Value = arrTemplate(parRowIndex, 13)
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenMark3.Name).Value = arrTemplate(parRowIndex, INT_COL_JOKENMARK3)
                                     'メインテーブル項目条件３内容
-                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue3.Name).Value = Replace(arrTemplate(parRowIndex, 14), """", "'")
+                                    grdMainTable.Rows(parGridIndex).Cells(colMainJokenValue3.Name).Value = Replace(arrTemplate(parRowIndex, INT_COL_JOKENVALUE3), """", "'")
                                     ' Only the first grid row with a matching name is updated.
                                     Exit For
                                 End If
@@ -370,14 +370,14 @@ Partial Public Class EXRMT010Form
                 Loop
 
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[SUB1]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[SUB1]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "TableCount="
                         Case Else
                             ' Each row other than "TableCount=" adds one sub-table 1 entry. Column
@@ -387,17 +387,17 @@ Partial Public Class EXRMT010Form
                             parGridIndex = grdSub1List.Rows.Count() - 1
 
                             'サブ1テーブル1テーブル名
-                            grdSub1List.Rows(parGridIndex).Cells(colSub1TableName.Name).Value = arrTemplate(parRowIndex, 2)
+                            grdSub1List.Rows(parGridIndex).Cells(colSub1TableName.Name).Value = arrTemplate(parRowIndex, INT_COL_TABLENAME)
                             'サブ1テーブル1テーブル名・別名
-                            grdSub1List.Rows(parGridIndex).Cells(colSub1TableNameAs.Name).Value = arrTemplate(parRowIndex, 3)
+                            grdSub1List.Rows(parGridIndex).Cells(colSub1TableNameAs.Name).Value = arrTemplate(parRowIndex, INT_COL_TABLENAMEAS)
                             'サブ1テーブル1結合設定
-                            cboSub1Link.SelectedValue = arrTemplate(parRowIndex, 19)
+                            cboSub1Link.SelectedValue = arrTemplate(parRowIndex, INT_COL_LINKCODE)
                             ' cboSub1Link serves as a lookup from the link code in column 19 to
                             ' its display text.
                             grdSub1List.Rows(parGridIndex).Cells(colSub1LinkName.Name).Value = cboSub1Link.Text
-                            grdSub1List.Rows(parGridIndex).Cells(colSub1LinkCode.Name).Value = arrTemplate(parRowIndex, 19)
+                            grdSub1List.Rows(parGridIndex).Cells(colSub1LinkCode.Name).Value = arrTemplate(parRowIndex, INT_COL_LINKCODE)
                             'サブ1テーブル1最大配列数
-                            grdSub1List.Rows(parGridIndex).Cells(colSub1MaxArrIndex.Name).Value = arrTemplate(parRowIndex, 20)
+                            grdSub1List.Rows(parGridIndex).Cells(colSub1MaxArrIndex.Name).Value = arrTemplate(parRowIndex, INT_COL_MAXARRINDEX)
 
                             ' Column 20 holds the highest zero-based field index, so a value of 3
                             ' gives four field rows, 0 to 3. The matching "[SUB1-n]" section must
@@ -410,7 +410,7 @@ Partial Public Class EXRMT010Form
                                 ' example, the third row added pairs with "[SUB1-3]". The pairing
                                 ' holds only when grdSub1List starts with no rows, because the
                                 ' index comes from Rows.Count.
-                                If arrTemplate(parSubRowIndex, 1) = "[SUB1-" & parGridIndex + 1 & "]" Then
+                                If arrTemplate(parSubRowIndex, INT_COL_SECTION) = "[SUB1-" & parGridIndex + 1 & "]" Then
                                     Exit For
                                 End If
                             Next parSubRowIndex
@@ -418,13 +418,13 @@ Partial Public Class EXRMT010Form
                             parSubRowIndex = parSubRowIndex + 1
                             intArrIndex = 0
 
-                            Do While arrTemplate(parSubRowIndex, 1) <> ""
-                                Select Case arrTemplate(parSubRowIndex, 1)
+                            Do While arrTemplate(parSubRowIndex, INT_COL_KEY) <> ""
+                                Select Case arrTemplate(parSubRowIndex, INT_COL_KEY)
                                     Case "TableName="
                                         ' This only warns; the table name kept for the row comes
                                         ' from column 2 of its [SUB1] row.
-                                        If Not cboSub1Table.Items.Contains(arrTemplate(parSubRowIndex, 2)) Then
-                                            MsgBox("サブテーブル1（" & arrTemplate(parSubRowIndex, 2) & "）がデータベースに存在しません。" & vbCrLf & "再度、サブテーブル1を指定しなおして下さい。", _
+                                        If Not cboSub1Table.Items.Contains(arrTemplate(parSubRowIndex, INT_COL_NAME)) Then
+                                            MsgBox("サブテーブル1（" & arrTemplate(parSubRowIndex, INT_COL_NAME) & "）がデータベースに存在しません。" & vbCrLf & "再度、サブテーブル1を指定しなおして下さい。", _
                                                    MsgBoxStyle.Exclamation, _
                                                    My.Application.Info.ProductName)
                                         End If
@@ -436,35 +436,35 @@ Partial Public Class EXRMT010Form
                                     ' used for the main table.
                                     Case Else
                                         'サブ1テーブル1項目名称
-                                        arrSub1InputData(intArrIndex, colSub1Name.Index) = arrTemplate(parSubRowIndex, 2)
+                                        arrSub1InputData(intArrIndex, colSub1Name.Index) = arrTemplate(parSubRowIndex, INT_COL_NAME)
                                         'サブ1テーブル1項目コメント
-                                        arrSub1InputData(intArrIndex, colSub1Comment.Index) = arrTemplate(parSubRowIndex, 16)
+                                        arrSub1InputData(intArrIndex, colSub1Comment.Index) = arrTemplate(parSubRowIndex, INT_COL_COMMENT)
                                         'サブ1テーブル1項目データタイプ
-                                        arrSub1InputData(intArrIndex, colSub1Type.Index) = arrTemplate(parSubRowIndex, 3)
+                                        arrSub1InputData(intArrIndex, colSub1Type.Index) = arrTemplate(parSubRowIndex, INT_COL_TYPE)
                                         'サブ1テーブル1項目データタイプ区分
-                                        arrSub1InputData(intArrIndex, colSub1TypeKbn.Index) = arrTemplate(parSubRowIndex, 4)
+                                        arrSub1InputData(intArrIndex, colSub1TypeKbn.Index) = arrTemplate(parSubRowIndex, INT_COL_TYPEKBN)
                                         'サブ1テーブル1項目データ長
-                                        arrSub1InputData(intArrIndex, colSub1Length.Index) = arrTemplate(parSubRowIndex, 5)
+                                        arrSub1InputData(intArrIndex, colSub1Length.Index) = arrTemplate(parSubRowIndex, INT_COL_LENGTH)
                                         'サブ1テーブル1項目出力
-                                        arrSub1InputData(intArrIndex, colSub1Output.Index) = arrTemplate(parSubRowIndex, 6)
+                                        arrSub1InputData(intArrIndex, colSub1Output.Index) = arrTemplate(parSubRowIndex, INT_COL_OUTPUT)
                                         'サブ1テーブル1項目並び順
-                                        arrSub1InputData(intArrIndex, colSub1SortNo.Index) = arrTemplate(parSubRowIndex, 7)
+                                        arrSub1InputData(intArrIndex, colSub1SortNo.Index) = arrTemplate(parSubRowIndex, INT_COL_SORTNO)
                                         'サブ1テーブル1項目並び順
-                                        arrSub1InputData(intArrIndex, colSub1Sort.Index) = arrTemplate(parSubRowIndex, 8)
+                                        arrSub1InputData(intArrIndex, colSub1Sort.Index) = arrTemplate(parSubRowIndex, INT_COL_SORT)
                                         'サブ1テーブル1項目結合キー
-                                        arrSub1InputData(intArrIndex, colSub1LinkKey.Index) = arrTemplate(parSubRowIndex, 15)
+                                        arrSub1InputData(intArrIndex, colSub1LinkKey.Index) = arrTemplate(parSubRowIndex, INT_COL_LINKKEY)
                                         'サブ1テーブル1項目条件１マーク
-                                        arrSub1InputData(intArrIndex, colSub1JokenMark1.Index) = arrTemplate(parSubRowIndex, 9)
+                                        arrSub1InputData(intArrIndex, colSub1JokenMark1.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK1)
                                         'サブ1テーブル1項目条件１内容
-                                        arrSub1InputData(intArrIndex, colSub1JokenValue1.Index) = Replace(arrTemplate(parSubRowIndex, 10), """", "'")
+                                        arrSub1InputData(intArrIndex, colSub1JokenValue1.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE1), """", "'")
                                         'サブ1テーブル1項目条件２マーク
-                                        arrSub1InputData(intArrIndex, colSub1JokenMark2.Index) = arrTemplate(parSubRowIndex, 11)
+                                        arrSub1InputData(intArrIndex, colSub1JokenMark2.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK2)
                                         'サブ1テーブル1項目条件２内容
-                                        arrSub1InputData(intArrIndex, colSub1JokenValue2.Index) = Replace(arrTemplate(parSubRowIndex, 12), """", "'")
+                                        arrSub1InputData(intArrIndex, colSub1JokenValue2.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE2), """", "'")
                                         'サブ1テーブル1項目条件３マーク
-                                        arrSub1InputData(intArrIndex, colSub1JokenMark3.Index) = arrTemplate(parSubRowIndex, 13)
+                                        arrSub1InputData(intArrIndex, colSub1JokenMark3.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK3)
                                         'サブ1テーブル1項目条件３内容
-                                        arrSub1InputData(intArrIndex, colSub1JokenValue3.Index) = Replace(arrTemplate(parSubRowIndex, 14), """", "'")
+                                        arrSub1InputData(intArrIndex, colSub1JokenValue3.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE3), """", "'")
 
                                         ' Only field rows advance the array row; "TableName=" and
                                         ' "FieldCount=" rows do not.
@@ -491,14 +491,14 @@ Partial Public Class EXRMT010Form
                 cboSub2Sub1Table.SelectedValue = ""
 
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[SUB2]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[SUB2]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "TableCount="
                         Case Else
                             ' Same layout as [SUB1], plus columns 17 and 18 for the parent
@@ -508,19 +508,19 @@ Partial Public Class EXRMT010Form
                             parGridIndex = grdSub2List.Rows.Count() - 1
 
                             'サブ2テーブル1テーブル名
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2Sub1TableName.Name).Value = arrTemplate(parRowIndex, 17)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2Sub1TableName.Name).Value = arrTemplate(parRowIndex, INT_COL_LINKTABLENAME)
                             'サブ2テーブル1テーブル名・別名
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2Sub1TableNameAs.Name).Value = arrTemplate(parRowIndex, 18)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2Sub1TableNameAs.Name).Value = arrTemplate(parRowIndex, INT_COL_LINKTABLENAMEAS)
                             'サブ2テーブル2テーブル名
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2TableName.Name).Value = arrTemplate(parRowIndex, 2)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2TableName.Name).Value = arrTemplate(parRowIndex, INT_COL_TABLENAME)
                             'サブ2テーブル2テーブル名・別名
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2TableNameAs.Name).Value = arrTemplate(parRowIndex, 3)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2TableNameAs.Name).Value = arrTemplate(parRowIndex, INT_COL_TABLENAMEAS)
                             'サブ2テーブル2結合設定
-                            cboSub2Link.SelectedValue = arrTemplate(parRowIndex, 19)
+                            cboSub2Link.SelectedValue = arrTemplate(parRowIndex, INT_COL_LINKCODE)
                             grdSub2List.Rows(parGridIndex).Cells(colSub2LinkName.Name).Value = cboSub2Link.Text
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2LinkCode.Name).Value = arrTemplate(parRowIndex, 19)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2LinkCode.Name).Value = arrTemplate(parRowIndex, INT_COL_LINKCODE)
                             'サブ2テーブル2最大配列数
-                            grdSub2List.Rows(parGridIndex).Cells(colSub2MaxArrIndex.Name).Value = arrTemplate(parRowIndex, 20)
+                            grdSub2List.Rows(parGridIndex).Cells(colSub2MaxArrIndex.Name).Value = arrTemplate(parRowIndex, INT_COL_MAXARRINDEX)
 
 
                             intMaxArrIndex = grdSub2List.Rows(parGridIndex).Cells(colSub2MaxArrIndex.Name).Value
@@ -529,7 +529,7 @@ Partial Public Class EXRMT010Form
                             ReDim arrSub2InputData(intMaxArrIndex, grdSub2Table.ColumnCount - 1)
 
                             For parSubRowIndex = 1 To parMaxRowNo
-                                If arrTemplate(parSubRowIndex, 1) = "[SUB2-" & parGridIndex + 1 & "]" Then
+                                If arrTemplate(parSubRowIndex, INT_COL_SECTION) = "[SUB2-" & parGridIndex + 1 & "]" Then
                                     Exit For
                                 End If
                             Next parSubRowIndex
@@ -537,46 +537,46 @@ Partial Public Class EXRMT010Form
                             parSubRowIndex = parSubRowIndex + 1
                             intArrIndex = 0
 
-                            Do While arrTemplate(parSubRowIndex, 1) <> ""
-                                Select Case arrTemplate(parSubRowIndex, 1)
+                            Do While arrTemplate(parSubRowIndex, INT_COL_KEY) <> ""
+                                Select Case arrTemplate(parSubRowIndex, INT_COL_KEY)
                                     Case "TableName="
-                                        If Not cboSub2Table.Items.Contains(arrTemplate(parSubRowIndex, 2)) Then
-                                            MsgBox("サブテーブル2（" & arrTemplate(parSubRowIndex, 2) & "）がデータベースに存在しません。" & vbCrLf & "再度、サブテーブル2を指定しなおして下さい。", _
+                                        If Not cboSub2Table.Items.Contains(arrTemplate(parSubRowIndex, INT_COL_NAME)) Then
+                                            MsgBox("サブテーブル2（" & arrTemplate(parSubRowIndex, INT_COL_NAME) & "）がデータベースに存在しません。" & vbCrLf & "再度、サブテーブル2を指定しなおして下さい。", _
                                                    MsgBoxStyle.Exclamation, _
                                                    My.Application.Info.ProductName)
                                         End If
                                     Case "FieldCount="
                                     Case Else
                                         'サブ2テーブル1項目名称
-                                        arrSub2InputData(intArrIndex, colSub2Name.Index) = arrTemplate(parSubRowIndex, 2)
+                                        arrSub2InputData(intArrIndex, colSub2Name.Index) = arrTemplate(parSubRowIndex, INT_COL_NAME)
                                         'サブ2テーブル1項目コメント
-                                        arrSub2InputData(intArrIndex, colSub2Comment.Index) = arrTemplate(parSubRowIndex, 16)
+                                        arrSub2InputData(intArrIndex, colSub2Comment.Index) = arrTemplate(parSubRowIndex, INT_COL_COMMENT)
                                         'サブ2テーブル1項目データタイプ
-                                        arrSub2InputData(intArrIndex, colSub2Type.Index) = arrTemplate(parSubRowIndex, 3)
+                                        arrSub2InputData(intArrIndex, colSub2Type.Index) = arrTemplate(parSubRowIndex, INT_COL_TYPE)
                                         'サブ2テーブル1項目データタイプ区分
-                                        arrSub2InputData(intArrIndex, colSub2TypeKbn.Index) = arrTemplate(parSubRowIndex, 4)
+                                        arrSub2InputData(intArrIndex, colSub2TypeKbn.Index) = arrTemplate(parSubRowIndex, INT_COL_TYPEKBN)
                                         'サブ2テーブル1項目データ長
-                                        arrSub2InputData(intArrIndex, colSub2Length.Index) = arrTemplate(parSubRowIndex, 5)
+                                        arrSub2InputData(intArrIndex, colSub2Length.Index) = arrTemplate(parSubRowIndex, INT_COL_LENGTH)
                                         'サブ2テーブル1項目出力
-                                        arrSub2InputData(intArrIndex, colSub2Output.Index) = arrTemplate(parSubRowIndex, 6)
+                                        arrSub2InputData(intArrIndex, colSub2Output.Index) = arrTemplate(parSubRowIndex, INT_COL_OUTPUT)
                                         'サブ2テーブル1項目並び順
-                                        arrSub2InputData(intArrIndex, colSub2SortNo.Index) = arrTemplate(parSubRowIndex, 7)
+                                        arrSub2InputData(intArrIndex, colSub2SortNo.Index) = arrTemplate(parSubRowIndex, INT_COL_SORTNO)
                                         'サブ2テーブル1項目並び順
-                                        arrSub2InputData(intArrIndex, colSub2Sort.Index) = arrTemplate(parSubRowIndex, 8)
+                                        arrSub2InputData(intArrIndex, colSub2Sort.Index) = arrTemplate(parSubRowIndex, INT_COL_SORT)
                                         'サブ2テーブル1項目結合キー
-                                        arrSub2InputData(intArrIndex, colSub2LinkKey.Index) = arrTemplate(parSubRowIndex, 15)
+                                        arrSub2InputData(intArrIndex, colSub2LinkKey.Index) = arrTemplate(parSubRowIndex, INT_COL_LINKKEY)
                                         'サブ2テーブル1項目条件１マーク
-                                        arrSub2InputData(intArrIndex, colSub2JokenMark1.Index) = arrTemplate(parSubRowIndex, 9)
+                                        arrSub2InputData(intArrIndex, colSub2JokenMark1.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK1)
                                         'サブ2テーブル1項目条件１内容
-                                        arrSub2InputData(intArrIndex, colSub2JokenValue1.Index) = Replace(arrTemplate(parSubRowIndex, 10), """", "'")
+                                        arrSub2InputData(intArrIndex, colSub2JokenValue1.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE1), """", "'")
                                         'サブ2テーブル1項目条件２マーク
-                                        arrSub2InputData(intArrIndex, colSub2JokenMark2.Index) = arrTemplate(parSubRowIndex, 11)
+                                        arrSub2InputData(intArrIndex, colSub2JokenMark2.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK2)
                                         'サブ2テーブル1項目条件２内容
-                                        arrSub2InputData(intArrIndex, colSub2JokenValue2.Index) = Replace(arrTemplate(parSubRowIndex, 12), """", "'")
+                                        arrSub2InputData(intArrIndex, colSub2JokenValue2.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE2), """", "'")
                                         'サブ2テーブル1項目条件３マーク
-                                        arrSub2InputData(intArrIndex, colSub2JokenMark3.Index) = arrTemplate(parSubRowIndex, 13)
+                                        arrSub2InputData(intArrIndex, colSub2JokenMark3.Index) = arrTemplate(parSubRowIndex, INT_COL_JOKENMARK3)
                                         'サブ2テーブル1項目条件３内容
-                                        arrSub2InputData(intArrIndex, colSub2JokenValue3.Index) = Replace(arrTemplate(parSubRowIndex, 14), """", "'")
+                                        arrSub2InputData(intArrIndex, colSub2JokenValue3.Index) = Replace(arrTemplate(parSubRowIndex, INT_COL_JOKENVALUE3), """", "'")
                                         intArrIndex = intArrIndex + 1
                                 End Select
 
@@ -595,36 +595,36 @@ Partial Public Class EXRMT010Form
                 Call ReportTableSet()
 
                 For parRowIndex = 1 To parMaxRowNo
-                    If arrTemplate(parRowIndex, 1) = "[GROUPNAME]" Then
+                    If arrTemplate(parRowIndex, INT_COL_SECTION) = "[GROUPNAME]" Then
                         Exit For
                     End If
                 Next parRowIndex
 
                 parRowIndex = parRowIndex + 1
-                Do While arrTemplate(parRowIndex, 1) <> ""
-                    Select Case arrTemplate(parRowIndex, 1)
+                Do While arrTemplate(parRowIndex, INT_COL_KEY) <> ""
+                    Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         ' "GroupNameCount=" is ignored. Each "GroupNameN=" row sets key N from
                         ' column 2, and only "True" in column 8 ticks its page key box.
                         Case "GroupNameCount="
                         Case "GroupName1="
-                            cboReportGroupName1.Text = arrTemplate(parRowIndex, 2)
-                            If arrTemplate(parRowIndex, 8) = "True" Then
+                            cboReportGroupName1.Text = arrTemplate(parRowIndex, INT_COL_POSNAME)
+                            If arrTemplate(parRowIndex, INT_COL_POSPAGEKEY) = "True" Then
                                 chkReportPageKey1.Checked = True
                             Else
                                 chkReportPageKey1.Checked = False
                             End If
 
                         Case "GroupName2="
-                            cboReportGroupName2.Text = arrTemplate(parRowIndex, 2)
-                            If arrTemplate(parRowIndex, 8) = "True" Then
+                            cboReportGroupName2.Text = arrTemplate(parRowIndex, INT_COL_POSNAME)
+                            If arrTemplate(parRowIndex, INT_COL_POSPAGEKEY) = "True" Then
                                 chkReportPageKey2.Checked = True
                             Else
                                 chkReportPageKey2.Checked = False
                             End If
 
                         Case "GroupName3="
-                            cboReportGroupName3.Text = arrTemplate(parRowIndex, 2)
-                            If arrTemplate(parRowIndex, 8) = "True" Then
+                            cboReportGroupName3.Text = arrTemplate(parRowIndex, INT_COL_POSNAME)
+                            If arrTemplate(parRowIndex, INT_COL_POSPAGEKEY) = "True" Then
                                 chkReportPageKey3.Checked = True
                             Else
                                 chkReportPageKey3.Checked = False

@@ -88,7 +88,7 @@ Partial Public Class EXRMT010Form
             ' grid's section-marker column. On later saves the layout already has that column and
             ' must not shift again.
             If bolSheet = False Then
-                .Columns(1).Insert(Shift:=-4161)    'xlToRight
+                .Columns(1).Insert(Shift:=INT_XLS_TORIGHT)    'xlToRight
                 .Columns(1).ColumnWidth = 5
             End If
 

@@ -248,7 +248,7 @@ Partial Public Class EXRMT010Form
                     Next intRow
                     ' Sum is enabled only when the matching report column has type "2". When no
                     ' report row matches, strGroup stays "" and Sum is disabled.
-                    If strGroup = "2" Then
+                    If strGroup = STR_TYPEKBN_NUMERIC Then
                         mnuGroupSum.Enabled = True
                     Else
                         mnuGroupSum.Enabled = False

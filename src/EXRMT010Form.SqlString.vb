@@ -69,7 +69,7 @@ Partial Public Class EXRMT010Form
                         Else
                             grdView.Columns.Add("colView" & i, .Cells(colMainName.Name).Value)
                         End If
-                        If .Cells(colMainTypeKbn.Name).Value = "2" Then
+                        If .Cells(colMainTypeKbn.Name).Value = STR_TYPEKBN_NUMERIC Then
                             ' 数字のデータは右寄せ表示
                             grdView.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         End If
@@ -109,7 +109,7 @@ Partial Public Class EXRMT010Form
                             Else
                                 grdView.Columns.Add("colView" & i, arrSub1InputData(c, colSub1Name.Index))
                             End If
-                            If arrSub1InputData(c, colSub1TypeKbn.Index) = "2" Then
+                            If arrSub1InputData(c, colSub1TypeKbn.Index) = STR_TYPEKBN_NUMERIC Then
                                 ' 数字のデータは右寄せ表示
                                 grdView.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                             End If
@@ -148,7 +148,7 @@ Partial Public Class EXRMT010Form
                             Else
                                 grdView.Columns.Add("colView" & i, arrSub2InputData(c, colSub2Name.Index))
                             End If
-                            If arrSub2InputData(c, colSub2TypeKbn.Index) = "2" Then
+                            If arrSub2InputData(c, colSub2TypeKbn.Index) = STR_TYPEKBN_NUMERIC Then
                                 ' 数字のデータは右寄せ表示
                                 grdView.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                             End If
@@ -573,7 +573,7 @@ Partial Public Class EXRMT010Form
 
                     If .Cells(strM1Op).Value <> "" Or .Cells(strM1Val).Value <> "" Then
                         ' 型が日付型なら値の前後に日付指定を付ける
-                        If .Cells(colMainTypeKbn.Name).Value = "3" Then
+                        If .Cells(colMainTypeKbn.Name).Value = STR_TYPEKBN_DATE Then
                             ' Date values: Oracle wraps the value in to_date(' ... ','YYYY-MM-DD
                             ' HH24:MI:SS'), SQL Server in single quotes, and Excel and Access
                             ' wrap it in #.

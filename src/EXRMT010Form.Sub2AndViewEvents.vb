@@ -309,7 +309,7 @@ Partial Public Class EXRMT010Form
                     e.Value = Trim(CStr(e.Value))
                     ' Quoting applies only when the row's type column holds "1". Other rows keep
                     ' the trimmed text with double quotes already replaced.
-                    If grdSub2Table.Rows(e.RowIndex).Cells(colSub2TypeKbn.Name).Value = "1" Then
+                    If grdSub2Table.Rows(e.RowIndex).Cells(colSub2TypeKbn.Name).Value = STR_TYPEKBN_CHAR Then
                         If InStr(CStr(e.Value), ",") <> 0 Then    ' 「,」が存在する場合
                             ' Each non-empty piece is quoted unless it already has the quote, and
                             ' empty pieces are dropped. For example, a,'b',,c becomes 'a','b','c'.

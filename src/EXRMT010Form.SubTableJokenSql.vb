@@ -61,7 +61,7 @@ Partial Public Class EXRMT010Form
                    arrSub1InputData(intArrIndex, intValueStartIndex) <> "" Then
 
                     '副問い合わせ1のデータ型が「時刻型」の場合
-                    If arrSub1InputData(intArrIndex, colSub1TypeKbn.Index) = "3" Then
+                    If arrSub1InputData(intArrIndex, colSub1TypeKbn.Index) = STR_TYPEKBN_DATE Then
 
                         Select Case True
                             '「データベース」が「Oracle」の場合
@@ -243,7 +243,7 @@ Partial Public Class EXRMT010Form
                    arrSub2InputData(intArrIndex, intValueStartIndex) <> "" Then
 
                     '副問い合わせ2のデータ型が「時刻型」の場合
-                    If arrSub2InputData(intArrIndex, colSub2TypeKbn.Index) = "3" Then
+                    If arrSub2InputData(intArrIndex, colSub2TypeKbn.Index) = STR_TYPEKBN_DATE Then
 
                         Select Case True
                             '「データベース」が「Oracle」の場合

@@ -167,19 +167,19 @@ Partial Public Class EXRMT010Form
                             Case "LONG", "RAW", "LONG RAW", "TIMESTAMP(0)", _
                                     "BFILE", "BLOB", "CLOB", "NCLOB", _
                                     "ROWID", "UROWID"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                             Case "CHAR", "VARCHAR2", "NCHAR", "NVARCHAR2"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "1"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_CHAR
                             Case "NUMBER", "FLOAT"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "2"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_NUMERIC
                             Case "DATE"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "3"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_DATE
                             Case Else
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                         End Select
                         '不明やバイナリに値が入らないようにReadOnlyに上書き（但しサービス管理・ユーザー登録画面は除く）
                         If grdList.ReadOnly = False Then
-                            If grdList.Rows(i).Cells(strColTypeKbn).Value = "0" Then
+                            If grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER Then
                                 grdList.Rows(i).ReadOnly = True
                                 grdList.Rows(i).DefaultCellStyle.BackColor = _
                                                 ColorTranslator.FromOle(RGB(230, 230, 230))
@@ -367,20 +367,20 @@ Partial Public Class EXRMT010Form
                             Case "BINARY", "VARBINARY", "IMAGE", "SQL_VARIANT", _
                                     "TIMESTAMP", "UNIQUEIDENTIFIER", "XML", _
                                     "DATETIMEOFFSET", "GEOGRAPHY", "GEOMETRY", "HIERARCHYID"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                             Case "CHAR", "VARCHAR", "NCHAR", "NVARCHAR", "TEXT", "NTEXT"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "1"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_CHAR
                             Case "NUMERIC", "DECIMAL", "BIGINT", "INT", "SMALLINT", "TINYINT", "BIT", _
                                     "SMALLMONEY", "REAL", "FLOAT", "MONEY"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "2"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_NUMERIC
                             Case "DATETIME", "SMALLDATETIME", "DATE", "DATETIME2", "TIME"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "3"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_DATE
                             Case Else
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                         End Select
                         '不明やバイナリに値が入らないようにReadOnlyに上書き（但しサービス管理・ユーザー登録画面は除く）
                         If grdList.ReadOnly = False Then
-                            If grdList.Rows(i).Cells(strColTypeKbn).Value = "0" Then
+                            If grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER Then
                                 grdList.Rows(i).ReadOnly = True
                                 grdList.Rows(i).DefaultCellStyle.BackColor = _
                                                 ColorTranslator.FromOle(RGB(230, 230, 230))
@@ -574,23 +574,23 @@ Partial Public Class EXRMT010Form
                         ' Yes/No.
                         Select Case grdList.Rows(i).Cells(strColType).Value
                             Case "OLE Object"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                             Case "テキスト", "メモ"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "1"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_CHAR
                             Case "数値(ﾊﾞｲﾄ)", "数値(整数)", "数値(長整)", "Auto(長整)", _
                                     "数値(単精)", "数値(倍精)", "数値(ﾚﾌﾟﾘ)", "Auto(ﾚﾌﾟﾘ)", _
                                     "数値(十進)", "通貨"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "2"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_NUMERIC
                             Case "日付/時刻"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "3"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_DATE
                             Case "Yes/No"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "4"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_YESNO
                             Case Else
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                         End Select
                         '不明やバイナリに値が入らないようにReadOnlyに上書き（但しサービス管理・ユーザー登録画面は除く）
                         If grdList.ReadOnly = False Then
-                            If grdList.Rows(i).Cells(strColTypeKbn).Value = "0" Then
+                            If grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER Then
                                 grdList.Rows(i).ReadOnly = True
                                 grdList.Rows(i).DefaultCellStyle.BackColor = _
                                                 ColorTranslator.FromOle(RGB(230, 230, 230))
@@ -686,18 +686,18 @@ Partial Public Class EXRMT010Form
                         ' name, get "0" and are locked.
                         Select Case grdList.Rows(i).Cells(strColType).Value
                             Case "テキスト"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "1"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_CHAR
                             Case "数値"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "2"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_NUMERIC
                             Case "日付/時刻"
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "3"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_DATE
                             Case Else
-                                grdList.Rows(i).Cells(strColTypeKbn).Value = "0"
+                                grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER
                         End Select
                     End If
                     '不明やバイナリに値が入らないようにReadOnlyに上書き（但しサービス管理・ユーザー登録画面は除く）
                     If grdList.ReadOnly = False Then
-                        If grdList.Rows(i).Cells(strColTypeKbn).Value = "0" Then
+                        If grdList.Rows(i).Cells(strColTypeKbn).Value = STR_TYPEKBN_OTHER Then
                             grdList.Rows(i).ReadOnly = True
                             grdList.Rows(i).DefaultCellStyle.BackColor = _
                                             ColorTranslator.FromOle(RGB(230, 230, 230))

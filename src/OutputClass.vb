@@ -297,7 +297,7 @@ Public Class OutputClass
         objRange = Nothing
 
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[EXCEL]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[EXCEL]" Then
                 Exit For
             End If
         Next
@@ -310,16 +310,16 @@ Public Class OutputClass
         strOutKbn = ""
         strNaiyo = ""
         intBlankRow = 0
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "Output="
-                    strOutKbn = CStr(objExcelArray(i, 2))
+                    strOutKbn = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "NoData="
-                    strNaiyo = CStr(objExcelArray(i, 2))
+                    strNaiyo = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "BlankRow="
-                    intBlankRow = CInt(objExcelArray(i, 2))
+                    intBlankRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "PageRow="
-                    intPageRow = CInt(objExcelArray(i, 2))
+                    intPageRow = CInt(objExcelArray(i, INT_COL_VALUE))
             End Select
             i = i + 1
         Loop
@@ -329,16 +329,16 @@ Public Class OutputClass
         '------------------------------------------------------------------------------------------
         If strJokenName Is Nothing Then
             For i = 1 To intSystemRowCount
-                If objExcelArray(i, 1) = "[JOKEN]" Then
+                If objExcelArray(i, INT_COL_SECTION) = "[JOKEN]" Then
                     Exit For
                 End If
             Next
             i = i + 1
             j = 0
-            Do While objExcelArray(i, 1) <> ""
-                Select Case objExcelArray(i, 1)
+            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                Select Case objExcelArray(i, INT_COL_KEY)
                     Case "JokenCount="
-                        intPosition = CInt(objExcelArray(i, 2))
+                        intPosition = CInt(objExcelArray(i, INT_COL_VALUE))
                         If intPosition <> 0 Then
                             If strJokenNaiyo Is Nothing Then
                                 ReDim Preserve strJokenNaiyo(intPosition - 1)
@@ -348,7 +348,7 @@ Public Class OutputClass
                         End If
                     Case Else
                         ReDim Preserve strJokenName(j)
-                        strJokenName(j) = objExcelArray(i, 2)
+                        strJokenName(j) = objExcelArray(i, INT_COL_JOKENNAME)
                         If strJokenNaiyo(j) Is Nothing Then
                             strJokenNaiyo(j) = ""
                         End If
@@ -364,16 +364,16 @@ Public Class OutputClass
         '------------------------------------------------------------------------------------------
         If strInputName Is Nothing Then
             For i = 1 To intSystemRowCount
-                If objExcelArray(i, 1) = "[INPUT]" Then
+                If objExcelArray(i, INT_COL_SECTION) = "[INPUT]" Then
                     Exit For
                 End If
             Next
             i = i + 1
             j = 0
-            Do While objExcelArray(i, 1) <> ""
-                Select Case objExcelArray(i, 1)
+            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                Select Case objExcelArray(i, INT_COL_KEY)
                     Case "InputCount="
-                        intInputCount = CInt(objExcelArray(i, 2))
+                        intInputCount = CInt(objExcelArray(i, INT_COL_VALUE))
                         If intInputCount <> 0 Then
                             If strInputNaiyo Is Nothing Then
                                 ReDim Preserve strInputNaiyo(intInputCount - 1)
@@ -383,7 +383,7 @@ Public Class OutputClass
                         End If
                     Case Else
                         ReDim Preserve strInputName(j)
-                        strInputName(j) = objExcelArray(i, 2)
+                        strInputName(j) = objExcelArray(i, INT_COL_JOKENNAME)
                         If strInputNaiyo(j) Is Nothing Then
                             strInputNaiyo(j) = ""
 
@@ -414,7 +414,7 @@ Public Class OutputClass
         'ExcelのDatabase設定
         '------------------------------------------------------------------------------------------
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[DATABASE]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[DATABASE]" Then
                 Exit For
             End If
         Next
@@ -425,20 +425,20 @@ Public Class OutputClass
         strUserName = ""
         strPassword = ""
         strAccessPath = ""
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "Database="
-                    strDatabase = CStr(objExcelArray(i, 2))
+                    strDatabase = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "ServerName="
-                    strServerName = CStr(objExcelArray(i, 2))
+                    strServerName = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "DatabaseName="
-                    strDatabaseName1 = CStr(objExcelArray(i, 2))
+                    strDatabaseName1 = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "UserName="
-                    strUserName = CStr(objExcelArray(i, 2))
+                    strUserName = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "Password="
-                    strPassword = CStr(objExcelArray(i, 2))
+                    strPassword = CStr(objExcelArray(i, INT_COL_VALUE))
                 Case "AccessPath="
-                    strAccessPath = CStr(objExcelArray(i, 2))
+                    strAccessPath = CStr(objExcelArray(i, INT_COL_VALUE))
 
             End Select
             i = i + 1
@@ -454,31 +454,31 @@ Public Class OutputClass
         objExcelSheet = clsExcel.objSheet
 
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[SQL]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[SQL]" Then
                 Exit For
             End If
         Next
 
         i = i + 1
         strSql = ""
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "SqlCount="
 
                 Case Else
-                    If InStr(CStr(objExcelArray(i, 2)), "para[") <> 0 And InStr(CStr(objExcelArray(i, 2)), "]") <> 0 Then
+                    If InStr(CStr(objExcelArray(i, INT_COL_VALUE)), "para[") <> 0 And InStr(CStr(objExcelArray(i, INT_COL_VALUE)), "]") <> 0 Then
 
                         If Not strJokenName Is Nothing Then
 
                             For j = 0 To UBound(strJokenName)
 
-                                If InStr(CStr(objExcelArray(i, 2)), strJokenName(j)) <> 0 Then
+                                If InStr(CStr(objExcelArray(i, INT_COL_VALUE)), strJokenName(j)) <> 0 Then
 
                                     If strJokenNaiyo(j) <> "" Then
                                         '空白以外であれば
 
                                         'クォートで囲まれた条件値はパラメータで渡し、それ以外（入力チェック済の数値・日付等）は置き換える
-                                        strSql = strSql & Replace(Regex.Replace(CStr(objExcelArray(i, 2)), "N?'([^']*)" & Regex.Escape(strJokenName(j)) & "([^']*)'",
+                                        strSql = strSql & Replace(Regex.Replace(CStr(objExcelArray(i, INT_COL_VALUE)), "N?'([^']*)" & Regex.Escape(strJokenName(j)) & "([^']*)'",
                                                                                 Function(m As Match)
                                                                                     lstParameter.Add(m.Groups(1).Value & strJokenNaiyo(j) & m.Groups(2).Value)
                                                                                     Return "?"
@@ -489,7 +489,7 @@ Public Class OutputClass
                                         'パラメータの値が空白であった場合、AND条件は無効とし戻り値が必ず"False"となるようにする。
                                         '2つ目の条件を使用する場合の1つ目の条件で、Aで「<>」、Bで「<=」を条件としてセットしている場合、
                                         'パラメータの値が空白であってもセットしたAND条件が適用される。（この場合、Aが必ず真なのでBの真偽で戻り値が決まってしまう）
-                                        If Mid(CStr(objExcelArray(i, 2)), 1, 6) = " AND (" Then
+                                        If Mid(CStr(objExcelArray(i, INT_COL_VALUE)), 1, 6) = " AND (" Then
 
                                             strSql &= " AND (1<>1"
 
@@ -507,7 +507,7 @@ Public Class OutputClass
 
                     Else
 
-                        strSql &= objExcelArray(i, 2) & vbNewLine
+                        strSql &= objExcelArray(i, INT_COL_VALUE) & vbNewLine
 
                     End If
 
@@ -522,75 +522,75 @@ Public Class OutputClass
         End If
 
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[ROW]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[ROW]" Then
                 Exit For
             End If
         Next
         i = i + 1
         intReYobiInsertRowCount = 0
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "RHStartRow="
-                    intRHStartRow = CInt(objExcelArray(i, 2))
+                    intRHStartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "RHEndRow="
-                    intRHEndRow = CInt(objExcelArray(i, 2))
+                    intRHEndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "PHStartRow="
-                    intPHStartRow = CInt(objExcelArray(i, 2))
+                    intPHStartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "PHEndRow="
-                    intPHEndRow = CInt(objExcelArray(i, 2))
+                    intPHEndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GH1StartRow="
-                    intGH1StartRow = CInt(objExcelArray(i, 2))
+                    intGH1StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GH1EndRow="
-                    intGH1EndRow = CInt(objExcelArray(i, 2))
+                    intGH1EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGH1EndRow Then
                         intReYobiInsertRowCount = intGH1EndRow
                     End If
                 Case "GH2StartRow="
-                    intGH2StartRow = CInt(objExcelArray(i, 2))
+                    intGH2StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GH2EndRow="
-                    intGH2EndRow = CInt(objExcelArray(i, 2))
+                    intGH2EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGH2EndRow Then
                         intReYobiInsertRowCount = intGH2EndRow
                     End If
                 Case "GH3StartRow="
-                    intGH3StartRow = CInt(objExcelArray(i, 2))
+                    intGH3StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GH3EndRow="
-                    intGH3EndRow = CInt(objExcelArray(i, 2))
+                    intGH3EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGH3EndRow Then
                         intReYobiInsertRowCount = intGH3EndRow
                     End If
                 Case "DTStartRow="
-                    intDTStartRow = CInt(objExcelArray(i, 2))
+                    intDTStartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "DTEndRow="
-                    intDTEndRow = CInt(objExcelArray(i, 2))
+                    intDTEndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intDTEndRow Then
                         intReYobiInsertRowCount = intDTEndRow
                     End If
                 Case "GF3StartRow="
-                    intGF3StartRow = CInt(objExcelArray(i, 2))
+                    intGF3StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GF3EndRow="
-                    intGF3EndRow = CInt(objExcelArray(i, 2))
+                    intGF3EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGF3EndRow Then
                         intReYobiInsertRowCount = intGF3EndRow
                     End If
                 Case "GF2StartRow="
-                    intGF2StartRow = CInt(objExcelArray(i, 2))
+                    intGF2StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GF2EndRow="
-                    intGF2EndRow = CInt(objExcelArray(i, 2))
+                    intGF2EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGF2EndRow Then
                         intReYobiInsertRowCount = intGF2EndRow
                     End If
                 Case "GF1StartRow="
-                    intGF1StartRow = CInt(objExcelArray(i, 2))
+                    intGF1StartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "GF1EndRow="
-                    intGF1EndRow = CInt(objExcelArray(i, 2))
+                    intGF1EndRow = CInt(objExcelArray(i, INT_COL_VALUE))
                     If intReYobiInsertRowCount < intGF1EndRow Then
                         intReYobiInsertRowCount = intGF1EndRow
                     End If
                 Case "RFStartRow="
-                    intRFStartRow = CInt(objExcelArray(i, 2))
+                    intRFStartRow = CInt(objExcelArray(i, INT_COL_VALUE))
                 Case "RFEndRow="
-                    intRFEndRow = CInt(objExcelArray(i, 2))
+                    intRFEndRow = CInt(objExcelArray(i, INT_COL_VALUE))
             End Select
             i = i + 1
         Loop
@@ -601,13 +601,13 @@ Public Class OutputClass
         'Excelのグループ設定
         '------------------------------------------------------------------------------------------
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[POSITION]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[POSITION]" Then
                 Exit For
             End If
         Next
         i = i + 1
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "PositionCount="
 
                 Case Else
@@ -619,19 +619,19 @@ Public Class OutputClass
         intPositionColumnNo = i
 
         For i = 1 To intSystemRowCount
-            If objExcelArray(i, 1) = "[GROUPNAME]" Then
+            If objExcelArray(i, INT_COL_SECTION) = "[GROUPNAME]" Then
                 Exit For
             End If
         Next
         i = i + 1
-        Do While objExcelArray(i, 1) <> ""
-            Select Case objExcelArray(i, 1)
+        Do While objExcelArray(i, INT_COL_KEY) <> ""
+            Select Case objExcelArray(i, INT_COL_KEY)
                 Case "GroupNameCount="
 
                 Case "GroupName1="
-                    If objExcelArray(i, 2) <> "" Then
-                        intGroupName1ColumnNo = objExcelArray(i, 3)
-                        If objExcelArray(i, 8) = "True" Then
+                    If objExcelArray(i, INT_COL_POSNAME) <> "" Then
+                        intGroupName1ColumnNo = objExcelArray(i, INT_COL_POSINDEX)
+                        If objExcelArray(i, INT_COL_POSPAGEKEY) = "True" Then
                             bolGH1 = True
                         Else
                             bolGH1 = False
@@ -641,9 +641,9 @@ Public Class OutputClass
                         bolGH1 = False
                     End If
                 Case "GroupName2="
-                    If objExcelArray(i, 2) <> "" Then
-                        intGroupName2ColumnNo = objExcelArray(i, 3)
-                        If objExcelArray(i, 8) = "True" Then
+                    If objExcelArray(i, INT_COL_POSNAME) <> "" Then
+                        intGroupName2ColumnNo = objExcelArray(i, INT_COL_POSINDEX)
+                        If objExcelArray(i, INT_COL_POSPAGEKEY) = "True" Then
                             bolGH2 = True
                         Else
                             bolGH2 = False
@@ -653,9 +653,9 @@ Public Class OutputClass
                         bolGH2 = False
                     End If
                 Case "GroupName3="
-                    If objExcelArray(i, 2) <> "" Then
-                        intGroupName3ColumnNo = objExcelArray(i, 3)
-                        If objExcelArray(i, 8) = "True" Then
+                    If objExcelArray(i, INT_COL_POSNAME) <> "" Then
+                        intGroupName3ColumnNo = objExcelArray(i, INT_COL_POSINDEX)
+                        If objExcelArray(i, INT_COL_POSPAGEKEY) = "True" Then
                             bolGH3 = True
                         Else
                             bolGH3 = False
@@ -681,9 +681,9 @@ Public Class OutputClass
 
         '拡張子により出力可能行数が異なる
         If Path.GetExtension(strTemplatePath) = ".xlsx" Then
-            intRowCount = 1048576
+            intRowCount = INT_XLS_MAXROWCOUNT2
         Else
-            intRowCount = 65536
+            intRowCount = INT_XLS_MAXROWCOUNT1
         End If
 
         intColumnCount = objExcelSheet.UsedRange.Columns(objExcelSheet.UsedRange.Columns.Count).Column
@@ -720,16 +720,16 @@ Public Class OutputClass
                 intRowCount = intRHEndRow - intRHStartRow + 1
                 ReDim arrPrintData(intRowCount - 1, intColumnCount - 1)
                 i = intPositionColumnNo
-                Do While objExcelArray(i, 1) <> ""
-                    If objExcelArray(i, 5) = "[RH]" Then
-                        If CStr(objExcelArray(i, 3)) <> "" Then
+                Do While objExcelArray(i, INT_COL_KEY) <> ""
+                    If objExcelArray(i, INT_COL_POSROWSETUP) = "[RH]" Then
+                        If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
                             If objTable.Rows.Count <> 0 Then
-                                arrPrintData(CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7))) = _
-                                        GetGroupTableValue(objTable, 0, True, True, "0", -1, -1, -1, "", "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                arrPrintData(CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX))) = _
+                                        GetGroupTableValue(objTable, 0, True, True, "0", -1, -1, -1, "", "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                             End If
                         Else
-                            arrPrintData(CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7))) = objExcelArray(i, 2)
+                            arrPrintData(CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX))) = objExcelArray(i, INT_COL_POSNAME)
                         End If
                     End If
                     i = i + 1
@@ -744,16 +744,16 @@ Public Class OutputClass
                 intRowCount = intRFEndRow - intRFStartRow + 1
                 ReDim arrPrintData(intRowCount - 1, intColumnCount - 1)
                 i = intPositionColumnNo
-                Do While objExcelArray(i, 1) <> ""
-                    If objExcelArray(i, 5) = "[RF]" Then
-                        If CStr(objExcelArray(i, 3)) <> "" Then
+                Do While objExcelArray(i, INT_COL_KEY) <> ""
+                    If objExcelArray(i, INT_COL_POSROWSETUP) = "[RF]" Then
+                        If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
                             If objTable.Rows.Count <> 0 Then
-                                arrPrintData(CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7))) = _
-                                        GetGroupTableValue(objTable, objTable.Rows.Count - 1, True, False, "0", -1, -1, -1, "", "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                arrPrintData(CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX))) = _
+                                        GetGroupTableValue(objTable, objTable.Rows.Count - 1, True, False, "0", -1, -1, -1, "", "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                             End If
                         Else
-                            arrPrintData(CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7))) = objExcelArray(i, 2)
+                            arrPrintData(CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX))) = objExcelArray(i, INT_COL_POSNAME)
                         End If
                     End If
                     i = i + 1
@@ -806,17 +806,17 @@ Public Class OutputClass
                             End If
                             objExcelSheet.Rows(intGH1StartRow & ":" & intGH1EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GH1]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, True, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH1]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, True, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
 
                                 End If
@@ -866,17 +866,17 @@ Public Class OutputClass
 
                             objExcelSheet.Rows(intGH2StartRow & ":" & intGH2EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GH2]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, True, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH2]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, True, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
                                 End If
                                 i = i + 1
@@ -927,17 +927,17 @@ Public Class OutputClass
 
                             objExcelSheet.Rows(intGH3StartRow & ":" & intGH3EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GH3]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, True, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH3]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, True, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
                                 End If
                                 i = i + 1
@@ -958,15 +958,15 @@ Public Class OutputClass
                     End If
                     objExcelSheet.Rows(intDTStartRow & ":" & intDTEndRow).Copy()
                     '行を挿入する行にリストを代入する
-                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                     i = intPositionColumnNo
-                    Do While objExcelArray(i, 1) <> ""
-                        If objExcelArray(i, 5) = "[DT]" Then
-                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objTable.Rows(intIndex)(CInt(objExcelArray(i, 3))).ToString
+                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[DT]" Then
+                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objTable.Rows(intIndex)(CInt(objExcelArray(i, INT_COL_POSINDEX))).ToString
                             Else
-                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                             End If
                         End If
                         i = i + 1
@@ -999,7 +999,7 @@ Public Class OutputClass
                                 End If
                                 objExcelSheet.Rows(intDTStartRow & ":" & intDTEndRow).Copy()
                                 '行を挿入する行にリストを代入する
-                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                 intPageDTEndRowIndex = intPageDTEndRowIndex + (intDTEndRow - intDTStartRow + 1)
 
@@ -1023,17 +1023,17 @@ Public Class OutputClass
 
                             objExcelSheet.Rows(intGF3StartRow & ":" & intGF3EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GF3]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, False, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF3]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, False, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
                                 End If
                                 i = i + 1
@@ -1060,18 +1060,18 @@ Public Class OutputClass
                                     End If
                                     objExcelSheet.Rows(intGF3StartRow & ":" & intGF3EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GF3]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF3]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
 
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, False, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, False, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                             End If
                                         End If
                                         i = i + 1
@@ -1091,18 +1091,18 @@ Public Class OutputClass
                                     End If
                                     objExcelSheet.Rows(intGH3StartRow & ":" & intGH3EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GH3]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, True, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH3]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, True, "3", intGroupName1ColumnNo, intGroupName2ColumnNo, intGroupName3ColumnNo, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName3ColumnNo).ToString, CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                             End If
                                         End If
                                         i = i + 1
@@ -1139,7 +1139,7 @@ Public Class OutputClass
                                 End If
                                 objExcelSheet.Rows(intDTStartRow & ":" & intDTEndRow).Copy()
                                 '行を挿入する行にリストを代入する
-                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                 intPageDTEndRowIndex = intPageDTEndRowIndex + (intDTEndRow - intDTStartRow + 1)
 
@@ -1160,17 +1160,17 @@ Public Class OutputClass
                             End If
                             objExcelSheet.Rows(intGF2StartRow & ":" & intGF2EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GF2]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, False, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF2]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, False, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
                                 End If
                                 i = i + 1
@@ -1198,17 +1198,17 @@ Public Class OutputClass
 
                                     objExcelSheet.Rows(intGF2StartRow & ":" & intGF2EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GF2]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, False, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF2]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, False, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                             End If
                                         End If
                                         i = i + 1
@@ -1227,17 +1227,17 @@ Public Class OutputClass
                                     End If
                                     objExcelSheet.Rows(intGH2StartRow & ":" & intGH2EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GH2]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, True, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH2]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, True, "2", intGroupName1ColumnNo, intGroupName2ColumnNo, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, objTable.Rows(intIndex)(intGroupName2ColumnNo).ToString, "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
 
                                             End If
                                         End If
@@ -1271,7 +1271,7 @@ Public Class OutputClass
                                 End If
                                 objExcelSheet.Rows(intDTStartRow & ":" & intDTEndRow).Copy()
                                 '行を挿入する行にリストを代入する
-                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                                 intPageDTEndRowIndex = intPageDTEndRowIndex + (intDTEndRow - intDTStartRow + 1)
 
@@ -1292,17 +1292,17 @@ Public Class OutputClass
                             End If
                             objExcelSheet.Rows(intGF1StartRow & ":" & intGF1EndRow).Copy()
                             '行を挿入する行にリストを代入する
-                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                            objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
                             i = intPositionColumnNo
-                            Do While objExcelArray(i, 1) <> ""
-                                If objExcelArray(i, 5) = "[GF1]" Then
-                                    If CStr(objExcelArray(i, 3)) <> "" Then
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                            GetGroupTableValue(objTable, intIndex, True, False, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                            Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF1]" Then
+                                    If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                            GetGroupTableValue(objTable, intIndex, True, False, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                     Else
-                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                        arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                     End If
                                 End If
                                 i = i + 1
@@ -1329,18 +1329,18 @@ Public Class OutputClass
                                     End If
                                     objExcelSheet.Rows(intGF1StartRow & ":" & intGF1EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GF1]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, False, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GF1]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, False, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
                                             End If
                                         End If
                                         i = i + 1
@@ -1360,18 +1360,18 @@ Public Class OutputClass
                                     End If
                                     objExcelSheet.Rows(intGH1StartRow & ":" & intGH1EndRow).Copy()
                                     '行を挿入する行にリストを代入する
-                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=-4121)
+                                    objExcelSheet.Rows(intPageDTEndRowIndex).Insert(Shift:=INT_XLS_DOWN)
 
 
                                     i = intPositionColumnNo
-                                    Do While objExcelArray(i, 1) <> ""
-                                        If objExcelArray(i, 5) = "[GH1]" Then
-                                            If CStr(objExcelArray(i, 3)) <> "" Then
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = _
-                                                    GetGroupTableValue(objTable, intIndex, False, True, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, 2)), CInt(objExcelArray(i, 3)), CStr(objExcelArray(i, 4)))
+                                    Do While objExcelArray(i, INT_COL_KEY) <> ""
+                                        If objExcelArray(i, INT_COL_POSROWSETUP) = "[GH1]" Then
+                                            If CStr(objExcelArray(i, INT_COL_POSINDEX)) <> "" Then
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = _
+                                                    GetGroupTableValue(objTable, intIndex, False, True, "1", intGroupName1ColumnNo, -1, -1, objTable.Rows(intIndex)(intGroupName1ColumnNo).ToString, "", "", CStr(objExcelArray(i, INT_COL_POSNAME)), CInt(objExcelArray(i, INT_COL_POSINDEX)), CStr(objExcelArray(i, INT_COL_POSTYPEKBN)))
 
                                             Else
-                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, 6)), CInt(objExcelArray(i, 7)) + 1) = objExcelArray(i, 2)
+                                                arrData(intPageDTEndRowIndex + CInt(objExcelArray(i, INT_COL_POSROWINDEX)), CInt(objExcelArray(i, INT_COL_POSCOLUMNINDEX)) + 1) = objExcelArray(i, INT_COL_POSNAME)
 
                                             End If
                                         End If
@@ -1400,13 +1400,13 @@ Public Class OutputClass
             DatabaseClose()
             clsExcel.ExcelEnd("", "", False, False, False)
             If Path.GetExtension(strTemplatePath) = ".xlsx" Then
-                If intPageDTEndRowIndex >= 1048576 Then
+                If intPageDTEndRowIndex >= INT_XLS_MAXROWCOUNT2 Then
                     strErrorMessage = "Excelの出力可能行数を超えたため、処理できません。" & vbNewLine & "帳票設定の抽出条件により絞込むなどの対処が必要です。"
                 Else
                     strErrorMessage = "帳票出力に失敗しました。帳票設定を確認してください。"
                 End If
             Else
-                If intPageDTEndRowIndex >= 65536 Then
+                If intPageDTEndRowIndex >= INT_XLS_MAXROWCOUNT1 Then
                     strErrorMessage = "Excelの出力可能行数を超えたため、処理できません。" & vbNewLine & "帳票設定の抽出条件により絞込むなどの対処が必要です。"
                 Else
                     strErrorMessage = "帳票出力に失敗しました。帳票設定を確認してください。"
@@ -1659,7 +1659,7 @@ Public Class OutputClass
                     Case "最大", "最小"
 
                         If Not (IsDBNull(objTable.Rows(intIndex)(intPositionIndex))) Then
-                            If strPositionTypeKbn = "2" Then
+                            If strPositionTypeKbn = STR_TYPEKBN_NUMERIC Then
 
                                 intCountIndex = intCountIndex + 1
                                 ReDim Preserve decCount(intCountIndex)
@@ -1699,7 +1699,7 @@ Public Class OutputClass
                     '空文字と0の比較をしている場合にFALSEと判断されるケースあり
                     If intCountIndex <> -1 Then
 
-                        If strPositionTypeKbn = "2" Then
+                        If strPositionTypeKbn = STR_TYPEKBN_NUMERIC Then
                             Array.Sort(decCount)
                             strValue = decCount(intCountIndex)
                         Else
@@ -1709,7 +1709,7 @@ Public Class OutputClass
                         End If
                     Else
 
-                        If strPositionTypeKbn = "2" Then
+                        If strPositionTypeKbn = STR_TYPEKBN_NUMERIC Then
                             strValue = "0"
                         Else
                             strValue = ""
@@ -1721,7 +1721,7 @@ Public Class OutputClass
                 Case "最小"
                     If intCountIndex <> -1 Then
 
-                        If strPositionTypeKbn = "2" Then
+                        If strPositionTypeKbn = STR_TYPEKBN_NUMERIC Then
                             Array.Sort(decCount)
                             strValue = decCount(0)
                         Else
@@ -1732,7 +1732,7 @@ Public Class OutputClass
 
                     Else
 
-                        If strPositionTypeKbn = "2" Then
+                        If strPositionTypeKbn = STR_TYPEKBN_NUMERIC Then
                             strValue = "0"
                         Else
                             strValue = ""
@@ -1787,19 +1787,19 @@ Public Class OutputClass
 
         objExcelSheet.Rows(intPHStartRow & ":" & intPHEndRow).Copy()
         '行を挿入する行にリストを代入する
-        objExcelSheet.Rows(intRow).Insert(Shift:=-4121)
+        objExcelSheet.Rows(intRow).Insert(Shift:=INT_XLS_DOWN)
 
 
         'ポジションセルへの設定
         i = intPositionStartRow
-        Do While arrSystem(i, 1) <> ""
-            If arrSystem(i, 5) = "[PH]" Then
-                If CStr(arrSystem(i, 3)) <> "" Then
+        Do While arrSystem(i, INT_COL_KEY) <> ""
+            If arrSystem(i, INT_COL_POSROWSETUP) = "[PH]" Then
+                If CStr(arrSystem(i, INT_COL_POSINDEX)) <> "" Then
                     If objTable.Rows.Count <> 0 Then
-                        arrData(intRow + CInt(arrSystem(i, 6)), CInt(arrSystem(i, 7)) + 1) = objTable.Rows(intIndex)(CInt(arrSystem(i, 3))).ToString
+                        arrData(intRow + CInt(arrSystem(i, INT_COL_POSROWINDEX)), CInt(arrSystem(i, INT_COL_POSCOLUMNINDEX)) + 1) = objTable.Rows(intIndex)(CInt(arrSystem(i, INT_COL_POSINDEX))).ToString
                     End If
                 Else
-                    arrData(intRow + CInt(arrSystem(i, 6)), CInt(arrSystem(i, 7)) + 1) = arrSystem(i, 2)
+                    arrData(intRow + CInt(arrSystem(i, INT_COL_POSROWINDEX)), CInt(arrSystem(i, INT_COL_POSCOLUMNINDEX)) + 1) = arrSystem(i, INT_COL_POSNAME)
                 End If
             End If
             i = i + 1

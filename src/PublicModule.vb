@@ -98,14 +98,14 @@ Public Module PublicModule
     Public Const INT_COL_TABLENAMEAS As Integer = 3
     ''' <summary>
     ''' Link columns continue after the comment column (16), so the definition sheet uses columns 1
-    ''' to 19.
+    ''' to 20.
     ''' </summary>
     Public Const INT_COL_LINKTABLENAME As Integer = 17
     Public Const INT_COL_LINKTABLENAMEAS As Integer = 18
     Public Const INT_COL_LINKCODE As Integer = 19
 
     ''' <summary>
-    ''' One more than the highest column index above (19).
+    ''' Column 20 of a sub-table row holds the highest index of its field rows.
     ''' </summary>
     Public Const INT_COL_MAXARRINDEX As Integer = 20
     ''' <summary>
@@ -117,8 +117,8 @@ Public Module PublicModule
     ''' </summary>
     Public Const INT_XLS_MAXROWCOUNT2 As Integer = 1048576 'Office2010
     ''' <summary>
-    ''' These must equal Excel's XlDirection values for xlDown and xlToRight, or Range.End receives
-    ''' an invalid direction.
+    ''' These equal Excel's xlShiftDown and xlShiftToRight, the Shift values that Range.Insert
+    ''' takes.
     ''' </summary>
     Public Const INT_XLS_DOWN As Integer = -4121
     Public Const INT_XLS_TORIGHT As Integer = -4161
