@@ -276,13 +276,13 @@ Partial Public Class EXRMT010Form
                     Select Case arrTemplate(parRowIndex, INT_COL_KEY)
                         Case "Database="
                             Select Case arrTemplate(parRowIndex, INT_COL_VALUE)
-                                Case "1"
+                                Case clsDb.STR_ORACLE
                                     rdbDatabase1.Checked = True
-                                Case "2"
+                                Case clsDb.STR_SQLSERVER
                                     rdbDatabase2.Checked = True
-                                Case "3"
+                                Case clsDb.STR_ACCESS
                                     rdbDatabase3.Checked = True
-                                Case "4"
+                                Case clsDb.STR_CSV
                                     rdbDatabase4.Checked = True
                             End Select
                         Case "ServerName="

@@ -167,10 +167,10 @@ Partial Public Class EXRMT010Form
             row = row + 1
             value(row, 0) = "Database="
             Select Case True
-                Case rdbDatabase1.Checked : value(row, 1) = "1" : row = row + 1
-                Case rdbDatabase2.Checked : value(row, 1) = "2" : row = row + 1
-                Case rdbDatabase3.Checked : value(row, 1) = "3" : row = row + 1
-                Case rdbDatabase4.Checked : value(row, 1) = "4" : row = row + 1        '2013/04/01 PrivateDBの追加
+                Case rdbDatabase1.Checked : value(row, 1) = clsDb.STR_ORACLE : row = row + 1
+                Case rdbDatabase2.Checked : value(row, 1) = clsDb.STR_SQLSERVER : row = row + 1
+                Case rdbDatabase3.Checked : value(row, 1) = clsDb.STR_ACCESS : row = row + 1
+                Case rdbDatabase4.Checked : value(row, 1) = clsDb.STR_CSV : row = row + 1        '2013/04/01 PrivateDBの追加
             End Select
             value(row, 0) = "ServerName="        '2010/02/09 帳票EXCEL情報追加
             value(row, 1) = txtServerName.Text

@@ -1828,25 +1828,25 @@ Public Class OutputClass
         Try
 
             Select Case strDatabase
-                Case "1"
+                Case clsDb.STR_ORACLE
                     clsDb.Database = clsDb.STR_ORACLE
                     clsDb.DatabaseName = strDatabaseName
                     clsDb.UserId = strUserName
                     clsDb.Password = strPassword
                     clsDb.DbOpen()
-                Case "2"
+                Case clsDb.STR_SQLSERVER
                     clsDb.Database = clsDb.STR_SQLSERVER
                     clsDb.ServerName = strServerName
                     clsDb.DatabaseName = strDatabaseName
                     clsDb.UserId = strUserName
                     clsDb.Password = strPassword
                     clsDb.DbOpen()
-                Case "3"
+                Case clsDb.STR_ACCESS
                     clsDb.Database = clsDb.STR_ACCESS
                     clsDb.DatabaseName = strAccessPath
                     clsDb.Password = strPassword
                     clsDb.DbOpen()
-                Case "4"
+                Case clsDb.STR_CSV
                     clsDb.Database = clsDb.STR_CSV
                     clsDb.DatabaseName = Path.GetDirectoryName(strAccessPath)
                     clsDb.DbOpen()
