@@ -194,7 +194,7 @@ Partial Public Class EXRMT010Form
 
             ' Line endings are reduced to LF before splitting, so no piece keeps a trailing CR.
             strSet = Replace(strSet, vbCrLf, vbLf)
-            Dim Sql() As String = strSet.ToString.Split(CChar(vbLf))
+            Dim Sql() As String = strSet.Split(CChar(vbLf))
             ' SqlCount is the number of non-empty pieces, the Sql rows written below. For example,
             ' "A" & vbLf & "B" & vbLf gives 3 pieces and SqlCount 2.
             value(row, 0) = "SqlCount=" : value(row, 1) = Sql.Count(Function(s) s <> "") : row = row + 1

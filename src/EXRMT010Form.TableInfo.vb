@@ -26,13 +26,12 @@ Partial Public Class EXRMT010Form
         Dim strColOutput As String = "" '出力格納列
         Dim strColSortNo As String = "" 'ソート番号格納列
         Dim strColSort As String = "" 'ソート格納列
-        Dim wk_grdList As String = grdList.Name
         Dim strSQL As String
         Dim i As Integer
         Dim dr As DataRow
 
         '各グリッドから情報を取得
-        Select Case wk_grdList
+        Select Case grdList.Name
             Case grdMainTable.Name
                 strNo = colMainNo.Name
                 strName = colMainName.Name
